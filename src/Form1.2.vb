@@ -11,7 +11,7 @@ Partial Public Class Form1
     ''' Because it is declared WithEvents, assigning a new Port to this field moves every
     ''' Handles-bound handler to the new object and detaches the old one.
     ''' </summary>
-    Public WithEvents SerialPort As OpenNETCF.IO.Serial.Port
+    Public WithEvents SerialPort As OpenNETCF.IO.Serial.Port = New Port("COM4")
 #End Region
 
 

@@ -9,14 +9,6 @@ Imports Microsoft.WindowsMobile.PocketOutlook
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Instance initializers run right after MyBase.New and before InitializeComponent, so both
-    ''' Port objects exist before any designer code or event handler can reach them. Each form
-    ''' instance gets its own pair.
-    ''' </summary>
-    Public Overridable Property SerialPort2() As Port = New Port("COM7")
-    Public Overridable Property SerialPort() As Port = New Port("COM4")
-
 #Region " Windows Form Designer generated code "
 
     ''' <summary>

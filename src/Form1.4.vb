@@ -445,8 +445,8 @@ Partial Public Class Form1
             autoget = myreg.GetValue("autoget2", False)
             autonew = myreg.GetValue("autonew2", False)
             Dim coduri As String
-            coduri = System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase
-            Dim folder As String = coduri.Substring(0, coduri.LastIndexOf("\"))
+            coduri = System.Reflection.Assembly.GetExecutingAssembly.Location
+            Dim folder As String = System.IO.Path.GetDirectoryName(coduri)
             mtsfolder = folder
             clang = myreg.GetValue("clang", "english")
             nopic = myreg.GetValue("nopic", False)

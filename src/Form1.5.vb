@@ -198,7 +198,7 @@ Partial Public Class Form1
         strs = msgarr.Split("%")
         For i = 1 To strs.Length - 1
             Dim strs2() As String = strs(i).Split("|")
-            Dim Item1 As New Windows.Forms.ListViewItem
+            Dim Item1 As New System.Windows.Forms.ListViewItem
             Item1.Text = strs2(0)
             myform14.ListView1.Items.Add(Item1)
         Next

@@ -11,8 +11,6 @@ Imports Microsoft.WindowsMobile.PocketOutlook
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Const FILE_DEVICE_HAL As Integer = 257
-
     ''' <summary>
     ''' Parses the lookup result for the cell in TextBox1 as "l1_l2_cell" and updates the text
     ''' boxes, icons, sounds and vibration. If cellexists is False it runs Timer1_Tick instead and

@@ -15,6 +15,7 @@ Partial Public Class Form1
         afterwards()
     End Sub
 
+    <StructLayout(LayoutKind.Sequential)> _
     Public Class ProcessInfo
         Public hProcess As Integer
         Public hThread As Integer

@@ -26,7 +26,7 @@ Inherits System.Windows.Forms.Form
     ''' SerialPort and SerialPort2 are separate port objects, each with its own WithEvents handlers,
     ''' so closing or reopening one leaves the other untouched.
     ''' </summary>
-    Public WithEvents SerialPort2 As OpenNETCF.IO.Serial.Port
+    Public WithEvents SerialPort2 As OpenNETCF.IO.Serial.Port = New OpenNETCF.IO.Serial.Port("COM7")
     Public line, coords, coordsmts As String
     Public ocupatgps As Boolean
     Public gpsinactive As Integer

@@ -117,6 +117,7 @@ Public Class Form12
     ''' Field order and Int32 widths follow the native PROCESS_INFORMATION layout that CreateProcess
     ''' fills in.
     ''' </summary>
+    <StructLayout(LayoutKind.Sequential)> _
     Public Class ProcessInfo
         Public hProcess As Int32
         Public hThread As Int32

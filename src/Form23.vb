@@ -154,6 +154,7 @@ Public Class Form23
     End Sub
     Public sharelink As String
     Protected Declare Function CreateProcess Lib "coredll.dll" (ByVal imageName As String, ByVal cmdLine As String, ByVal lpProcessAttributes As IntPtr, ByVal lpThreadAttributes As IntPtr, ByVal boolInheritHandles As Integer, ByVal dwCreationFlags As Integer, ByVal lpEnvironment As IntPtr, ByVal lpCurrentDir As IntPtr, ByVal si() As Byte, ByVal pi As ProcessInfo) As Integer
+    <StructLayout(LayoutKind.Sequential)> _
     Public Class ProcessInfo
         Public hProcess As Integer
         Public hThread As Integer

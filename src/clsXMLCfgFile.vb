@@ -192,7 +192,7 @@ Public Class clsXMLCfgFile
     Private Shared Function GetConfigFileName() As String
 
         ' Turns the assembly path "app.exe" into "app.config" beside it.
-        Return IO.Path.ChangeExtension(Assembly.GetExecutingAssembly().GetName().CodeBase, ".config")
+        Return IO.Path.ChangeExtension(Assembly.GetExecutingAssembly().Location, ".config")
 
     End Function
 

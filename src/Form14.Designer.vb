@@ -1,0 +1,81 @@
+Partial Class Form14
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
+    Private Sub InitializeComponent()
+        Me.MainMenu1 = New System.Windows.Forms.MainMenu
+        Me.MenuItem1 = New System.Windows.Forms.MenuItem
+        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.MenuItem4 = New System.Windows.Forms.MenuItem
+        Me.ListView1 = New System.Windows.Forms.ListView
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.SuspendLayout()
+        '
+        'MainMenu1
+        '
+        Me.MainMenu1.MenuItems.Add(Me.MenuItem1)
+        Me.MainMenu1.MenuItems.Add(Me.MenuItem2)
+        '
+        'MenuItem1
+        '
+        Me.MenuItem1.Text = "Back"
+        '
+        'MenuItem2
+        '
+        Me.MenuItem2.MenuItems.Add(Me.MenuItem3)
+        Me.MenuItem2.MenuItems.Add(Me.MenuItem4)
+        Me.MenuItem2.Text = "Options"
+        '
+        'MenuItem3
+        '
+        Me.MenuItem3.Text = "Reply"
+        '
+        'MenuItem4
+        '
+        Me.MenuItem4.Text = "Forward"
+        '
+        'ListView1
+        '
+        Me.ListView1.Font = New System.Drawing.Font("Segoe Condensed", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.ListView1.Location = New System.Drawing.Point(3, 3)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(474, 200)
+        Me.ListView1.TabIndex = 0
+        Me.ListView1.View = System.Windows.Forms.View.List
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Font = New System.Drawing.Font("Segoe Condensed", 9.0!, System.Drawing.FontStyle.Regular)
+        Me.TextBox1.Location = New System.Drawing.Point(3, 210)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(474, 200)
+        Me.TextBox1.TabIndex = 1
+        Me.TextBox1.ReadOnly = True
+        Me.TextBox1.Multiline = True
+        '
+        'Form14
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
+        Me.ClientSize = New System.Drawing.Size(480, 536)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Location = New System.Drawing.Point(0, 52)
+        Me.Menu = Me.MainMenu1
+        Me.Name = "Form14"
+        Me.Text = "Read Messages"
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

@@ -1,0 +1,27 @@
+Public Class Form20
+    Public myCaller20 As Form1
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+    End Sub
+
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+        Me.Hide()
+    End Sub
+
+    Public Sub lang()
+        'language support
+        If myCaller20.clang = "english" Then
+            Exit Sub
+        End If
+        Me.Text = myCaller20.langread("Public Transport")
+        MenuItem1.Text = myCaller20.langread("Back")
+        MenuItem2.Text = myCaller20.langread("Options")
+        MenuItem3.Text = myCaller20.langread("View")
+    End Sub
+End Class

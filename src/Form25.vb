@@ -1,0 +1,28 @@
+Public Class Form25
+    Public mycaller25 As Form6
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+    End Sub
+
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+        Me.Hide()
+    End Sub
+
+    Public Sub lang()
+        'language support
+        If mycaller25.myCaller6.clang = "english" Then
+            Exit Sub
+        End If
+        Me.Text = mycaller25.myCaller6.langread("Save to File")
+        MenuItem1.Text = mycaller25.myCaller6.langread("Cancel")
+        MenuItem2.Text = mycaller25.myCaller6.langread("Options")
+        MenuItem3.Text = mycaller25.myCaller6.langread("Save")
+        Label1.Text = mycaller25.myCaller6.langread("File")
+    End Sub
+End Class
