@@ -514,7 +514,7 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
                 Case Else
 
-                    TempAns = TempAns & "%" & Format(Hex(Asc(Mid(StringToEncode, i, 1))), "00")
+                    TempAns = TempAns & "%" & Hex(Asc(Mid(StringToEncode, i, 1))).PadLeft(2, "0"c)
 
             End Select
 

@@ -1,7 +1,7 @@
 ' Stand-in for OpenNETCF.IO.Serial (Port, BaudRates, Parity, StopBits): a serial port of the phone.
 ' "COMn:" maps to the device path in the environment setting OBMENO_COMn (a socat pty in tries and
-' tests). I/O hands on to System.IO.Ports; Mono raises no DataReceived, so a thread of its own polls
-' the input and raises it.
+' tests). Mono's System.IO.Ports refuses a pty, so the device is read and written through libc, and a
+' thread of its own collects the input and raises DataReceived.
 Namespace OpenNETCF.IO.Serial
     Public Enum BaudRates
         CBR_4800 = 4800
@@ -29,8 +29,13 @@ Namespace OpenNETCF.IO.Serial
         Public RThreshold As Integer = 1
         Public InputLen As Integer
         Public Settings As New DetailedPortSettings
-        Private device As System.IO.Ports.SerialPort
-        Private reader As System.Threading.Thread
+        Private fd As Integer = -1
+        Private received As New List(Of Byte)
+
+        Private Declare Function open Lib "libc" (ByVal path As String, ByVal flags As Integer) As Integer
+        Private Declare Function read Lib "libc" (ByVal fd As Integer, ByVal buffer() As Byte, ByVal count As IntPtr) As IntPtr
+        Private Declare Function write Lib "libc" (ByVal fd As Integer, ByVal buffer() As Byte, ByVal count As IntPtr) As IntPtr
+        Private Declare Function close Lib "libc" (ByVal fd As Integer) As Integer
 
         Public Sub New(ByVal name As String)
             PortName = name
@@ -38,7 +43,7 @@ Namespace OpenNETCF.IO.Serial
 
         Public ReadOnly Property IsOpen() As Boolean
             Get
-                Return device IsNot Nothing AndAlso device.IsOpen
+                Return fd >= 0
             End Get
         End Property
 
@@ -46,55 +51,64 @@ Namespace OpenNETCF.IO.Serial
             If IsOpen Then Return True
             Dim path As String = Environment.GetEnvironmentVariable("OBMENO_" & PortName.TrimEnd(":"c).ToUpper())
             If path = "" Then Throw New IOException(PortName & " is not mapped to a device")
-            device = New System.IO.Ports.SerialPort(path, Settings.BaudRate, System.IO.Ports.Parity.None, Settings.ByteSize, System.IO.Ports.StopBits.One)
-            device.Open()
-            reader = New System.Threading.Thread(AddressOf Watch)
+            ' O_RDWR Or O_NOCTTY Or O_NONBLOCK
+            Dim opened As Integer = open(path, &H2 Or &H100 Or &H800)
+            If opened < 0 Then Throw New IOException("cannot open " & path)
+            SyncLock received
+                received.Clear()
+            End SyncLock
+            fd = opened
+            Dim reader As New System.Threading.Thread(AddressOf Watch)
             reader.IsBackground = True
-            reader.Start(device)
+            reader.Start(opened)
             Return True
         End Function
 
         Public Sub Close()
-            If device IsNot Nothing Then device.Close()
-            device = Nothing
+            If fd >= 0 Then close(fd)
+            fd = -1
         End Sub
 
         Private Sub Watch(ByVal watched As Object)
-            Dim d As System.IO.Ports.SerialPort = watched
-            Try
-                While d.IsOpen
-                    If d.BytesToRead >= Math.Max(RThreshold, 1) Then
-                        RaiseEvent DataReceived()
-                    Else
-                        System.Threading.Thread.Sleep(20)
-                    End If
-                End While
-            Catch
-            End Try
+            Dim buffer(255) As Byte
+            While fd = watched
+                Dim n As Integer = read(watched, buffer, New IntPtr(256)).ToInt32()
+                If n > 0 Then
+                    SyncLock received
+                        received.AddRange(buffer.Take(n))
+                    End SyncLock
+                End If
+                If InBufferCount >= Math.Max(RThreshold, 1) AndAlso fd = watched Then
+                    RaiseEvent DataReceived()
+                ElseIf n <= 0 Then
+                    System.Threading.Thread.Sleep(20)
+                End If
+            End While
         End Sub
 
         Public ReadOnly Property InBufferCount() As Integer
             Get
-                If Not IsOpen Then Return 0
-                Return device.BytesToRead
+                SyncLock received
+                    Return received.Count
+                End SyncLock
             End Get
         End Property
 
         Public ReadOnly Property Input() As Byte()
             Get
-                Dim n As Integer = InBufferCount
-                If InputLen > 0 Then n = Math.Min(n, InputLen)
-                Dim data(n - 1) As Byte
-                If n > 0 Then n = device.Read(data, 0, n)
-                ReDim Preserve data(n - 1)
-                Return data
+                SyncLock received
+                    Dim n As Integer = received.Count
+                    If InputLen > 0 Then n = Math.Min(n, InputLen)
+                    Dim data() As Byte = received.Take(n).ToArray()
+                    received.RemoveRange(0, n)
+                    Return data
+                End SyncLock
             End Get
         End Property
 
         Public WriteOnly Property Output() As Byte()
             Set(ByVal value As Byte())
-                If Not IsOpen Then Throw New IOException(PortName & " is not open")
-                device.Write(value, 0, value.Length)
+                If Not IsOpen OrElse write(fd, value, New IntPtr(value.Length)).ToInt32() < 0 Then Throw New IOException(PortName & " cannot be written")
             End Set
         End Property
     End Class

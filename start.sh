@@ -1,0 +1,21 @@
+#!/bin/bash
+# Starts obmeno here as a user would: builds it, starts the location server stand-in (reached through
+# http_proxy) and runs the program under Xvfb with openbox, or on $DISPLAY when one is set.
+# State (registry under home/, the radio's cell file, uploads, logs) lives in $OBMENO_STATE.
+set -e
+cd "$(dirname "$0")"
+state=${OBMENO_STATE:-/tmp/obmeno}
+mkdir -p "$state/home" "$state/uploads"
+dotnet build src/obmeno.vbproj -v:q -nologo >/dev/null
+dotnet build stubs/server/LocationServer.vbproj -v:q -nologo >/dev/null
+[ -f "$state/cell.txt" ] || echo 200-6699 > "$state/cell.txt"
+export HOME="$state/home" MONO_IOMAP=all OBMENO_CELLFILE="$state/cell.txt" OBMENO_CONTACTS="$PWD/stubs/contacts.txt"
+trap 'kill $(jobs -p) 2>/dev/null' EXIT
+mono stubs/server/bin/Debug/net48/LocationServer.exe 18090 stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
+export http_proxy=http://127.0.0.1:18090
+cd src/bin/Debug/net48
+if [ -n "$DISPLAY" ]; then
+    mono obmeno.exe
+else
+    xvfb-run -a -s "-screen 0 800x700x24" bash -c "openbox >/dev/null 2>&1 & sleep 1; mono obmeno.exe"
+fi
