@@ -130,3 +130,44 @@ Public Class Pty
         If Not socat.HasExited Then socat.Kill()
     End Sub
 End Class
+
+''' <summary>
+''' The location server stand-in, started afresh (seeded from stubs/server/seed.txt) on a free port,
+''' and reached as the program reaches it: as its web proxy.
+''' </summary>
+Public Class Server
+    Implements IDisposable
+    Public Shared ReadOnly Seed As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(Server).Assembly.Location), "../../../../stubs/server/seed.txt"))
+    Public ReadOnly Uploads As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Public ReadOnly Log As New List(Of String)
+    Private ReadOnly proc As Process
+
+    Public Sub New()
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(Server).Assembly.Location), "LocationServer.exe")
+        proc = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}"" ""{3}""", exe, port, Seed, Uploads)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        AddHandler proc.OutputDataReceived, Sub(sender, e) SyncLock Log : Log.Add(e.Data) : End SyncLock
+        proc.BeginOutputReadLine()
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & port)
+        Assert.True(WaitFor(Function() Ask("http://location-server.example/v015tmr").Contains(","), 10000))
+    End Sub
+
+    ''' <summary>A GET through the server, as the program sends it; "" while it cannot be reached.</summary>
+    Public Shared Function Ask(ByVal url As String) As String
+        Try
+            Using client As New Net.WebClient
+                Return client.DownloadString(url)
+            End Using
+        Catch
+            Return ""
+        End Try
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not proc.HasExited Then proc.Kill()
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
+    End Sub
+End Class
