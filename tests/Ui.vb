@@ -149,7 +149,11 @@ Public Class Server
         probe.Stop()
         Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(Server).Assembly.Location), "LocationServer.exe")
         proc = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}"" ""{3}""", exe, port, Seed, Uploads)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        AddHandler proc.OutputDataReceived, Sub(sender, e) SyncLock Log : Log.Add(e.Data) : End SyncLock
+        AddHandler proc.OutputDataReceived, Sub(sender, e)
+                                                SyncLock Log
+                                                    Log.Add(e.Data)
+                                                End SyncLock
+                                            End Sub
         proc.BeginOutputReadLine()
         Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & port)
         Assert.True(WaitFor(Function() Ask("http://location-server.example/v015tmr").Contains(","), 10000))
