@@ -11,8 +11,8 @@ dotnet build stubs/server/LocationServer.vbproj -v:q -nologo >/dev/null
 [ -f "$state/cell.txt" ] || echo 200-6699 > "$state/cell.txt"
 export HOME="$state/home" MONO_IOMAP=all OBMENO_CELLFILE="$state/cell.txt" OBMENO_CONTACTS="$PWD/stubs/contacts.txt"
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
-mono stubs/server/bin/Debug/net48/LocationServer.exe 18090 stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
-export http_proxy=http://127.0.0.1:18090
+mono stubs/server/bin/Debug/net48/LocationServer.exe ${OBMENO_PORT:=18090} stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
+export http_proxy=http://127.0.0.1:$OBMENO_PORT
 cd src/bin/Debug/net48
 if [ -n "$DISPLAY" ]; then
     mono obmeno.exe
