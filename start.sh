@@ -8,11 +8,18 @@ state=${OBMENO_STATE:-/tmp/obmeno}
 mkdir -p "$state/home" "$state/uploads"
 dotnet build src/obmeno.vbproj -v:q -nologo >/dev/null
 dotnet build stubs/server/LocationServer.vbproj -v:q -nologo >/dev/null
+dotnet build stubs/gps/Gps.vbproj -v:q -nologo >/dev/null
 [ -f "$state/cell.txt" ] || echo 200-6699 > "$state/cell.txt"
 export HOME="$state/home" MONO_IOMAP=all OBMENO_CELLFILE="$state/cell.txt" OBMENO_CONTACTS="$PWD/stubs/contacts.txt"
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
 mono stubs/server/bin/Debug/net48/LocationServer.exe 18090 stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
 export http_proxy=http://127.0.0.1:18090
+# The GPS receiver stand-in on a socat pty: the program opens $state/gps as COM7 (GPS COM port 7 in Hardware).
+rm -f "$state/gps" "$state/gps-line"
+socat pty,raw,echo=0,link="$state/gps" pty,raw,echo=0,link="$state/gps-line" &
+while [ ! -e "$state/gps-line" ]; do sleep 0.1; done
+mono stubs/gps/bin/Debug/net48/Gps.exe "$state/gps-line" > "$state/gps.log" 2>&1 &
+export OBMENO_COM7="$state/gps"
 cd src/bin/Debug/net48
 if [ -n "$DISPLAY" ]; then
     mono obmeno.exe

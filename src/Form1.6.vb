@@ -506,6 +506,8 @@ Partial Public Class Form1
         ' The fix state machine compares these exact strings, so it must start at "Fix lost" for
         ' the first "A" status to take effect.
         gpsfixed = "Fix lost"
+        ' The first "$" from the GPS port parses the sentence gathered so far, which must not be Nothing.
+        line = ""
         emform()
         alreadywarned = False
 

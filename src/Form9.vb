@@ -11,7 +11,24 @@ Public Class Form9
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+        Timer1.Enabled = False
         Me.Hide()
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        TextBox1.Text = myCaller9.coords
+        TextBox2.Text = myCaller9.gpsspeed
+        TextBox3.Text = myCaller9.gpsfixed
+        TextBox4.Text = myCaller9.gpssent
+    End Sub
+
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        myCaller9.logging = Not myCaller9.logging
+        If myCaller9.logging Then
+            MenuItem3.Text = myCaller9.langread("Stop Logging")
+        Else
+            MenuItem3.Text = myCaller9.langread("Start Logging")
+        End If
     End Sub
 
     Public Sub lang()

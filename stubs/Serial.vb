@@ -30,6 +30,7 @@ Namespace OpenNETCF.IO.Serial
         Public InputLen As Integer
         Public Settings As New DetailedPortSettings
         Private fd As Integer = -1
+        Private reader As System.Threading.Thread
         Private received As New List(Of Byte)
 
         Private Declare Function open Lib "libc" (ByVal path As String, ByVal flags As Integer) As Integer
@@ -58,15 +59,18 @@ Namespace OpenNETCF.IO.Serial
                 received.Clear()
             End SyncLock
             fd = opened
-            Dim reader As New System.Threading.Thread(AddressOf Watch)
+            reader = New System.Threading.Thread(AddressOf Watch)
             reader.IsBackground = True
             reader.Start(opened)
             Return True
         End Function
 
         Public Sub Close()
-            If fd >= 0 Then close(fd)
+            Dim closed As Integer = fd
             fd = -1
+            ' The reader ends before the number is freed, so that an Open after it does not share it.
+            If reader IsNot Nothing AndAlso reader IsNot System.Threading.Thread.CurrentThread Then reader.Join()
+            If closed >= 0 Then close(closed)
         End Sub
 
         Private Sub Watch(ByVal watched As Object)
