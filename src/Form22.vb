@@ -14,6 +14,22 @@ Public Class Form22
         Me.Hide()
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        ' Stored as "1" / "0" like the alerts; Form1 reads them back into Booleans.
+        Dim mkey As OpenNETCF.Win32.RegistryKey = OpenNETCF.Win32.Registry.CurrentUser.CreateSubKey("OBMENO")
+        mkey.SetValue("autoget2", IIf(CheckBox1.Checked, "1", "0"))
+        mkey.SetValue("stopautomode", IIf(CheckBox2.Checked, "1", "0"))
+        mkey.SetValue("autostart", IIf(CheckBox3.Checked, "1", "0"))
+        mkey.SetValue("autonew2", IIf(CheckBox4.Checked, "1", "0"))
+        mkey.Close()
+
+        mycaller22.autoget = CheckBox1.Checked
+        mycaller22.stopautomode = CheckBox2.Checked
+        mycaller22.autostart = CheckBox3.Checked
+        mycaller22.autonew = CheckBox4.Checked
+        Me.Hide()
+    End Sub
+
     Public Sub lang()
         'language support
         If mycaller22.clang = "english" Then

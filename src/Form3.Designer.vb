@@ -119,6 +119,7 @@ Partial Class Form3
         '
         Me.ComboBox2.Font = New System.Drawing.Font("Segoe Condensed", 9.0!, System.Drawing.FontStyle.Regular)
         Me.ComboBox2.Location = New System.Drawing.Point(3, 258)
+        Me.ComboBox2.Items.AddRange(New Object() {"-12", "-11", "-10", "-9", "-8", "-7", "-6", "-5", "-4", "-3", "-2", "-1", "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"})
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(474, 40)
         Me.ComboBox2.TabIndex = 7

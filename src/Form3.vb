@@ -1,5 +1,6 @@
 Public Class Form3
     Public myCaller As Form1
+    Dim myform12 As Form12
 
     Public Sub New()
         MyBase.New()
@@ -12,6 +13,38 @@ Public Class Form3
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         Me.Hide()
+    End Sub
+
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        If ComboBox1.Text.Length < 3 Then
+            MessageBox.Show(myCaller.langread("Please specify your network operator..."))
+            Exit Sub
+        End If
+        If TextBox2.Text = "" Then
+            MessageBox.Show(myCaller.langread("Please specify your username..."))
+            Exit Sub
+        End If
+        Dim mkey As OpenNETCF.Win32.RegistryKey = OpenNETCF.Win32.Registry.CurrentUser.CreateSubKey("OBMENO")
+        mkey.SetValue("networknew", ComboBox1.Text.Substring(0, 3))
+        mkey.SetValue("phone", TextBox2.Text)
+        mkey.SetValue("password", TextBox3.Text)
+        mkey.SetValue("timezone", ComboBox2.Text)
+        mkey.Close()
+
+        myCaller.reteanew = ComboBox1.Text.Substring(0, 3)
+        myCaller.telefon = TextBox2.Text
+        myCaller.parola = TextBox3.Text
+        myCaller.tz = ComboBox2.Text
+        Me.Hide()
+    End Sub
+
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+        If myform12 Is Nothing Then
+            myform12 = New Form12
+            myform12.mycaller12 = Me
+            myform12.lang()
+        End If
+        myform12.Show()
     End Sub
 
     Public Sub lang()

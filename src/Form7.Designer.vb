@@ -61,6 +61,7 @@ Partial Class Form7
         '
         Me.ComboBox1.Font = New System.Drawing.Font("Segoe Condensed", 9.0!, System.Drawing.FontStyle.Regular)
         Me.ComboBox1.Location = New System.Drawing.Point(3, 33)
+        Me.ComboBox1.Items.AddRange(New Object() {"Phone library, type 1", "Phone library, type 2", "Phone library, type 3", "Phone library, type 4", "Phone library, type 5", "GSM modem on a COM port", "Fixed cell (no phone)", "Radio layer (RIL)"})
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(474, 40)
         Me.ComboBox1.TabIndex = 1
@@ -77,6 +78,7 @@ Partial Class Form7
         '
         Me.ComboBox2.Font = New System.Drawing.Font("Segoe Condensed", 9.0!, System.Drawing.FontStyle.Regular)
         Me.ComboBox2.Location = New System.Drawing.Point(3, 108)
+        Me.ComboBox2.Items.AddRange(New Object() {"COM0", "COM1", "COM2", "COM3", "COM4", "COM5", "COM6", "COM7", "COM8", "COM9"})
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(474, 40)
         Me.ComboBox2.TabIndex = 3
@@ -93,6 +95,7 @@ Partial Class Form7
         '
         Me.ComboBox3.Font = New System.Drawing.Font("Segoe Condensed", 9.0!, System.Drawing.FontStyle.Regular)
         Me.ComboBox3.Location = New System.Drawing.Point(3, 183)
+        Me.ComboBox3.Items.AddRange(New Object() {"None", "COM1", "COM2", "COM3", "COM4", "COM5", "COM6", "COM7", "COM8", "COM9"})
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.Size = New System.Drawing.Size(474, 40)
         Me.ComboBox3.TabIndex = 5

@@ -14,6 +14,32 @@ Public Class Form7
         Me.Hide()
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        Dim mkey As OpenNETCF.Win32.RegistryKey = OpenNETCF.Win32.Registry.CurrentUser.CreateSubKey("OBMENO")
+        mkey.SetValue("phone_model", ComboBox1.SelectedIndex + 1)
+        mkey.SetValue("comport", ComboBox2.SelectedIndex)
+        mkey.SetValue("gpscomport", ComboBox3.SelectedIndex)
+        mkey.SetValue("fpdegrees", IIf(CheckBox1.Checked, "1", "0"))
+        mkey.Close()
+
+        ' A changed port is opened at once; the modem's port only when the modem is the phone.
+        Dim modemchanged As Boolean = ComboBox2.SelectedIndex <> mycaller7.comport Or mycaller7.phonemodel <> 6
+        Dim gpschanged As Boolean = ComboBox3.SelectedIndex <> mycaller7.gpscomport
+        mycaller7.phonemodel = ComboBox1.SelectedIndex + 1
+        mycaller7.comport = ComboBox2.SelectedIndex
+        mycaller7.gpscomport = ComboBox3.SelectedIndex
+        mycaller7.fpdegrees = CheckBox1.Checked
+        If modemchanged And mycaller7.phonemodel = 6 Then
+            mycaller7.SerialPort.Close()
+            mycaller7.OpenPort("COM" + mycaller7.comport.ToString + ":")
+        End If
+        If gpschanged Then
+            mycaller7.SerialPort2.Close()
+            If mycaller7.gpscomport <> 0 Then mycaller7.OpenPort2("COM" + mycaller7.gpscomport.ToString + ":")
+        End If
+        Me.Hide()
+    End Sub
+
     Public Sub lang()
         'language support
         If mycaller7.clang = "english" Then
