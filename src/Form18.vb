@@ -14,6 +14,19 @@ Public Class Form18
         Me.Hide()
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        myCaller18.reminderdesc = TextBox1.Text
+        myCaller18.remindertext = TextBox2.Text
+        Me.Hide()
+    End Sub
+
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+        TextBox1.Text = ""
+        TextBox2.Text = ""
+        myCaller18.reminderdesc = ""
+        myCaller18.remindertext = ""
+    End Sub
+
     Public Sub lang()
         'language support
         If myCaller18.clang = "english" Then

@@ -14,7 +14,34 @@ Public Class Form19
         Me.Hide()
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        GetSightPostData()
+    End Sub
+
     Public Sub GetSightPostData()
+        ListView1.Clear()
+        Dim tempresult As String
+        Try
+            Cursor.Current = Cursors.WaitCursor
+            Dim wPage As Net.HttpWebRequest = Net.HttpWebRequest.Create("http://" + myCaller19.ip + "/v" + myCaller19.protocol + "lsp" + myCaller19.reteanew + myCaller19.spcid)
+            wPage.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
+            Dim wResp As Net.HttpWebResponse = wPage.GetResponse
+            Dim sr As New IO.StreamReader(wResp.GetResponseStream, System.Text.Encoding.ASCII)
+            tempresult = sr.ReadToEnd
+            sr.Close()
+            wResp.Close()
+            Cursor.Current = Cursors.Default
+            If tempresult = "" Then MessageBox.Show(myCaller19.errormessage) : Exit Sub
+            If tempresult = "The information is not available..." Then MessageBox.Show(myCaller19.langread("There is no sign post information available for this location...")) : Exit Sub
+        Catch
+            Cursor.Current = Cursors.Default
+            MessageBox.Show(myCaller19.errormessage)
+            Exit Sub
+        End Try
+        Dim strsp() As String = tempresult.Split(",")
+        For i As Integer = 0 To strsp.Length - 2
+            ListView1.Items.Add(New ListViewItem(strsp(i)))
+        Next
     End Sub
 
     Public Sub lang()

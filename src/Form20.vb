@@ -14,6 +14,11 @@ Public Class Form20
         Me.Hide()
     End Sub
 
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged, MenuItem3.Click
+        TextBox1.Text = ""
+        If ListView1.SelectedIndices.Count > 0 Then TextBox1.Text = myCaller20.strspt(ListView1.SelectedIndices(0))
+    End Sub
+
     Public Sub lang()
         'language support
         If myCaller20.clang = "english" Then
