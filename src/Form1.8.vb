@@ -20,6 +20,7 @@ Partial Public Class Form1
         spcid = TextBox1.Text
         myform20.Show()
         myform20.ListView1.Clear()
+        myform20.TextBox1.Text = ""
         Dim i As Integer
         Dim stringtoprint As String
         Dim tempresult As String

@@ -15,8 +15,8 @@ Public Class Form20
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged, MenuItem3.Click
-        TextBox1.Text = ""
-        If ListView1.SelectedIndices.Count > 0 Then TextBox1.Text = myCaller20.strspt(ListView1.SelectedIndices(0))
+        If ListView1.SelectedIndices.Count = 0 Then Exit Sub
+        TextBox1.Text = myCaller20.strspt(ListView1.SelectedIndices(0))
     End Sub
 
     Public Sub lang()

@@ -94,6 +94,7 @@ Public Class FeatureTests
             f.MenuItem38.PerformClick()
             Assert.Equal("There is no public transportation information available for this location...", Shown.Last)
             Assert.Equal(0, pt.ListView1.Items.Count)
+            Assert.Equal("", pt.TextBox1.Text)
             Finish(f)
         End Using
     End Sub
