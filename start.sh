@@ -8,11 +8,17 @@ state=${OBMENO_STATE:-/tmp/obmeno}
 mkdir -p "$state/home" "$state/uploads"
 dotnet build src/obmeno.vbproj -v:q -nologo >/dev/null
 dotnet build stubs/server/LocationServer.vbproj -v:q -nologo >/dev/null
+dotnet build stubs/modem/Modem.vbproj -v:q -nologo >/dev/null
 [ -f "$state/cell.txt" ] || echo 200-6699 > "$state/cell.txt"
 export HOME="$state/home" MONO_IOMAP=all OBMENO_CELLFILE="$state/cell.txt" OBMENO_CONTACTS="$PWD/stubs/contacts.txt"
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
 mono stubs/server/bin/Debug/net48/LocationServer.exe 18090 stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
 export http_proxy=http://127.0.0.1:18090
+# the modem (phone model 6, COM port 6 in Hardware): a pty pair, the modem stand-in on its far end
+socat pty,raw,echo=0,link="$state/modem" pty,raw,echo=0,link="$state/modem-line" &
+sleep 0.5
+mono stubs/modem/bin/Debug/net48/Modem.exe "$state/modem-line" > "$state/modem.log" 2>&1 &
+export OBMENO_COM6="$state/modem"
 cd src/bin/Debug/net48
 if [ -n "$DISPLAY" ]; then
     mono obmeno.exe
