@@ -97,8 +97,10 @@ Partial Public Class Form1
         Timer1.Enabled = False
         Timer2.Enabled = False
         checkperiodically()
-        Timer1.Enabled = True
-        Timer2.Enabled = True
+        If MenuItem11.Text = "Manual Mode" Then
+            Timer1.Enabled = True
+            Timer2.Enabled = True
+        End If
     End Sub
 
     Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
@@ -287,6 +289,7 @@ Partial Public Class Form1
                         Timer1.Enabled = False
                         Timer2.Enabled = False
                         MenuItem11.Text = "Auto Mode"
+                        Button6.Text = "Auto"
                     End If
                     Exit Sub
                 End If
@@ -333,6 +336,7 @@ Partial Public Class Form1
                     Timer1.Enabled = False
                     Timer2.Enabled = False
                     MenuItem11.Text = "Auto Mode"
+                    Button6.Text = "Auto"
                 End If
                 Exit Sub
             End If

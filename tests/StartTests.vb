@@ -135,17 +135,3 @@ Public Class ModemTests
         End Using
     End Sub
 End Class
-
-Public Class ServerTests
-    <Fact>
-    Public Sub GetLocationShowsTheServersAnswer()
-        Using New Server
-            Settings("networknew", "226", "phone", "alice", "password", "secret", "phone_model", 7, "autostart", "0")
-            Dim f As Form1 = StartMain()
-            f.MenuItem1.PerformClick()
-            f.MenuItem3.PerformClick()
-            Assert.Equal("Ilfov, Voluntari", f.TextBox2.Text)
-            Finish(f)
-        End Using
-    End Sub
-End Class

@@ -5,7 +5,9 @@
 ' Run: mono Modem.exe DEVICE
 Module Modem
     Sub Main(ByVal args() As String)
-        Dim line As New FileStream(args(0), FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+        ' two streams: a write on a read-write FileStream drops what it had read ahead
+        Dim line As New FileStream(args(0), FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
+        Dim answer As New FileStream(args(0), FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
         Dim command As String = ""
         Do
             Dim b As Integer = line.ReadByte()
@@ -20,8 +22,8 @@ Module Modem
             End If
             Console.WriteLine("modem: answers " & reply.Trim().Replace(vbCrLf, " "))
             Dim data() As Byte = System.Text.Encoding.ASCII.GetBytes(reply)
-            line.Write(data, 0, data.Length)
-            line.Flush()
+            answer.Write(data, 0, data.Length)
+            answer.Flush()
             command = ""
         Loop
     End Sub
