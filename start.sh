@@ -14,9 +14,10 @@ export HOME="$state/home" MONO_IOMAP=all OBMENO_CELLFILE="$state/cell.txt" OBMEN
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
 mono stubs/server/bin/Debug/net48/LocationServer.exe 18090 stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
 export http_proxy=http://127.0.0.1:18090
-# the modem (phone model 6, COM port 6 in Hardware): a pty pair, the modem stand-in on its far end
+# The GSM modem stand-in on a socat pty: the program opens $state/modem as COM6 (phone model 6, modem port 6 in Hardware).
+rm -f "$state/modem" "$state/modem-line"
 socat pty,raw,echo=0,link="$state/modem" pty,raw,echo=0,link="$state/modem-line" &
-sleep 0.5
+while [ ! -e "$state/modem-line" ]; do sleep 0.1; done
 mono stubs/modem/bin/Debug/net48/Modem.exe "$state/modem-line" > "$state/modem.log" 2>&1 &
 export OBMENO_COM6="$state/modem"
 cd src/bin/Debug/net48
