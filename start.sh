@@ -9,6 +9,7 @@ mkdir -p "$state/home" "$state/uploads"
 dotnet build src/obmeno.vbproj -v:q -nologo >/dev/null
 dotnet build stubs/server/LocationServer.vbproj -v:q -nologo >/dev/null
 dotnet build stubs/gps/Gps.vbproj -v:q -nologo >/dev/null
+dotnet build stubs/modem/Modem.vbproj -v:q -nologo >/dev/null
 [ -f "$state/cell.txt" ] || echo 200-6699 > "$state/cell.txt"
 export HOME="$state/home" MONO_IOMAP=all OBMENO_CELLFILE="$state/cell.txt" OBMENO_CONTACTS="$PWD/stubs/contacts.txt"
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
@@ -20,6 +21,12 @@ socat pty,raw,echo=0,link="$state/gps" pty,raw,echo=0,link="$state/gps-line" &
 while [ ! -e "$state/gps-line" ]; do sleep 0.1; done
 mono stubs/gps/bin/Debug/net48/Gps.exe "$state/gps-line" > "$state/gps.log" 2>&1 &
 export OBMENO_COM7="$state/gps"
+# The GSM modem stand-in on a socat pty: the program opens $state/modem as COM6 (phone model 6, modem port 6 in Hardware).
+rm -f "$state/modem" "$state/modem-line"
+socat pty,raw,echo=0,link="$state/modem" pty,raw,echo=0,link="$state/modem-line" &
+while [ ! -e "$state/modem-line" ]; do sleep 0.1; done
+mono stubs/modem/bin/Debug/net48/Modem.exe "$state/modem-line" > "$state/modem.log" 2>&1 &
+export OBMENO_COM6="$state/modem"
 cd src/bin/Debug/net48
 if [ -n "$DISPLAY" ]; then
     mono obmeno.exe
