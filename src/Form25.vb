@@ -14,6 +14,20 @@ Public Class Form25
         Me.Hide()
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        Try
+            Dim folder As String = TextBox1.Text.Substring(0, TextBox1.Text.LastIndexOf("\"c))
+            If Not IO.Directory.Exists(folder) Then IO.Directory.CreateDirectory(folder)
+            Dim w As IO.StreamWriter = IO.File.CreateText(TextBox1.Text)
+            w.Write(mycaller25.TextBox2.Text)
+            w.Close()
+        Catch
+            MessageBox.Show(mycaller25.myCaller6.langread("Error accesing") + " " + TextBox1.Text)
+            Exit Sub
+        End Try
+        Me.Hide()
+    End Sub
+
     Public Sub lang()
         'language support
         If mycaller25.myCaller6.clang = "english" Then

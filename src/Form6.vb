@@ -144,8 +144,8 @@ Public Class Form6
         Dim mobilname As String = myCaller6.TextBox3.Text
         If Not myCaller6.TextBox3.Text = "" Then
             If myCaller6.TextBox3.Text.IndexOf(" / you have new messages") <> -1 Then mobilname = myCaller6.TextBox3.Text.Remove(myCaller6.TextBox3.Text.Length - " / you have new messages".Length, " / you have new messages".Length)
-            If myCaller6.TextBox3.Text.Substring(myCaller6.TextBox3.Text.Length - 1, 1) = "*" Then mobilname = myCaller6.TextBox3.Text.Remove(myCaller6.TextBox3.Text.Length - 1, 1)
-            If myCaller6.TextBox3.Text.IndexOf("(!)") <> -1 Then mobilname = myCaller6.TextBox3.Text.Remove(myCaller6.TextBox3.Text.Length - "(!)".Length, "(!)".Length)
+            If mobilname.Substring(mobilname.Length - 1, 1) = "*" Then mobilname = mobilname.Remove(mobilname.Length - 1, 1)
+            If mobilname.IndexOf("(!)") <> -1 Then mobilname = mobilname.Remove(mobilname.Length - "(!)".Length, "(!)".Length)
         End If
 
         If distantaperc = " , " Then
@@ -218,7 +218,7 @@ Public Class Form6
         MenuItem3_Click(sender, e)
     End Sub
 
-    Private Sub Form6_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+    Private Sub Form6_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus, Me.Activated
         If ComboBox2.Text = "" Then
             ComboBox2.Text = "OBMENO"
         End If
