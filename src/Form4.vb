@@ -20,6 +20,7 @@ Public Class Form4
             Exit Sub
         End If
         Dim rs As String
+        TextBox1.Text = ""
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim request As Net.HttpWebRequest = Net.WebRequest.Create("http://" + myCaller3.ip + "/v" + myCaller3.protocol + "fnd" + myCaller3.telefon + "_" + myCaller3.parola + "_" + TextBox3.Text)
