@@ -406,6 +406,7 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         CutFilehdl.Close()
         ' Get the response.
         Dim udtWResponse As HttpWebResponse = udtWRequest.GetResponse
+        udtWResponse.Close()
 
     End Sub
 
