@@ -181,7 +181,7 @@ Public Class MessageTests
             Assert.True(IO.File.Exists(a.TextBox1.Text))
             a.MenuItem4.PerformClick()
             Assert.Single(Directory.GetFiles(s.Uploads, "*_alice_alice*.jpg"))
-            a.TextBox1.Text = file + ".txt"
+            a.TextBox1.Text = file.Replace("/", "\") + ".txt"
             a.MenuItem4.PerformClick()
             Assert.Equal(2, Directory.GetFiles(s.Uploads, "*_alice_" + name).Length)
             a.TextBox1.Text = "\no\such\file.jpg"
