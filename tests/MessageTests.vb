@@ -1,6 +1,5 @@
 ' Messages, attachments, drafts and Find User, through Form1 and the forms it opens, against the
 ' location server stand-in.
-Imports System.Reflection
 
 Public Class MessageTests
     Private Shared ReadOnly db As String = Path.GetDirectoryName(GetType(Form1).Assembly.Location) + "/database/"

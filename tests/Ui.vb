@@ -1,6 +1,5 @@
 ' Test helpers: the program's forms run on the test's own thread; its message boxes are read and
 ' answered by a timer that runs inside their modal loop.
-Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module Ui
