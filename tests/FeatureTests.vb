@@ -21,20 +21,12 @@ Public Class FeatureTests
         Return File.ReadAllText(logfile)
     End Function
 
-    Private Sub Key(ByVal f As Form1, ByVal k As Keys)
-        Raise(f, "Form1_KeyDown", New KeyEventArgs(k))
-    End Sub
-
-    Private Function Open(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).First(Function(x) x.Visible)
-    End Function
-
     <Fact>
     Public Sub SetStatusSendsTheTextAndRefusesAnEmptyOne()
         Using s As New Server
             Dim f As Form1 = Main("200-6699", False)
             f.MenuItem29.PerformClick()
-            Dim st As Form16 = Open(Of Form16)()
+            Dim st As Form16 = Opened(Of Form16)()
             st.MenuItem3.PerformClick()
             Assert.Equal("Please enter your status...", Shown.Last)
             st.TextBox1.Text = "At lunch, back_soon"
@@ -50,7 +42,7 @@ Public Class FeatureTests
     Public Sub SetReminderSavesAndClearsTheFields()
         Dim f As Form1 = Main("200-6699", False)
         f.Button9.PerformClick()
-        Dim r As Form18 = Open(Of Form18)()
+        Dim r As Form18 = Opened(Of Form18)()
         r.TextBox1.Text = "obor"
         r.TextBox2.Text = "Buy fruit"
         r.MenuItem3.PerformClick()
@@ -69,7 +61,7 @@ Public Class FeatureTests
         Using New Server
             Dim f As Form1 = Main("200-6699", False)
             Key(f, Keys.D8)
-            Dim sp As Form19 = Open(Of Form19)()
+            Dim sp As Form19 = Opened(Of Form19)()
             Assert.Equal({"Museum 200 m", "Train station 1 km"}, sp.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
             File.WriteAllText(cellfile, "200-6700")
             f.MenuItem1.PerformClick()
@@ -85,7 +77,7 @@ Public Class FeatureTests
         Using New Server
             Dim f As Form1 = Main("200-6699", False)
             Key(f, Keys.D9)
-            Dim pt As Form20 = Open(Of Form20)()
+            Dim pt As Form20 = Opened(Of Form20)()
             Assert.Equal(2, pt.ListView1.Items.Count)
             pt.ListView1.Items(1).Selected = True
             Assert.Equal("Tram 21", pt.TextBox1.Text)
@@ -210,7 +202,7 @@ Public Class FeatureTests
     Public Sub AboutShowsTheStartFormWithBack()
         Dim f As Form1 = Main("200-6699", False)
         f.MenuItem7.PerformClick()
-        Dim about As Form5 = Open(Of Form5)()
+        Dim about As Form5 = Opened(Of Form5)()
         Assert.True(about.MenuItem1.Enabled)
         Assert.False(about.Timer1.Enabled)
         about.MenuItem1.PerformClick()

@@ -21,10 +21,6 @@ Public Class LocationTests
         Return f.mtsfolder + "/database/locations.txt"
     End Function
 
-    Private Sub Key(ByVal f As Form1, ByVal k As Keys)
-        Raise(f, "Form1_KeyDown", New KeyEventArgs(k))
-    End Sub
-
     Private Function Lookups(ByVal s As Server) As Integer
         SyncLock s.Log
             Return s.Log.Where(Function(l) l IsNot Nothing AndAlso l.StartsWith("-> GET http://location-server.example/v015226")).Count()

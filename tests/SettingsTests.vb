@@ -1,9 +1,5 @@
 ' The settings screens of Form1's Settings menu and the language switch.
 Public Class SettingsTests
-    Private Shared Function Opened(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
     ''' <summary>A Form1 started afresh, reading what the last one saved.</summary>
     Private Shared Function Restart(ByVal f As Form1) As Form1
         Finish(f)

@@ -80,6 +80,16 @@ Public Module Ui
         Pump(50)
     End Sub
 
+    ''' <summary>The shown form of the given type, as a menu item just opened it.</summary>
+    Public Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last(Function(x) x.Visible)
+    End Function
+
+    ''' <summary>A key pressed on the main window (its KeyPreview handler).</summary>
+    Public Sub Key(ByVal f As Form1, ByVal k As Keys)
+        Raise(f, "Form1_KeyDown", New KeyEventArgs(k))
+    End Sub
+
     ''' <summary>Calls one of the form's private handlers, as a key press or event would.</summary>
     Public Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {target, If(e, EventArgs.Empty)})
