@@ -173,8 +173,7 @@ Module Program
                 Dim text As String = String.Join("^", m, 2, m.Length - 3)
                 Users(m(1)).NewMsgs.Add(m(0) & "|" & Clean(text) & "|" & Now2())
                 Return "Message sent..."
-            Case "lpt" : Return Lines(Trans, a.Substring(0, Math.Min(3, a.Length)) & "|" & If(a.Length > 3, a.Substring(3), ""))
-            Case "lsp" : Return Lines(Signs, a.Substring(0, Math.Min(3, a.Length)) & "|" & If(a.Length > 3, a.Substring(3), ""))
+            Case "lpt", "lsp" : Return Lines(If(cmd = "lpt", Trans, Signs), a.Substring(0, Math.Min(3, a.Length)) & "|" & If(a.Length > 3, a.Substring(3), ""))
             Case "pnt"
                 If f.Length < 2 OrElse Check(f(0), f(1)) <> "" Then Return "Invalid password..."
                 Return "You have " & Users(f(0)).Points & " points"
