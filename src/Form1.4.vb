@@ -117,13 +117,13 @@ Partial Public Class Form1
                 mystreamreader8.Close()
                 myresponse1.Close()
                 Cursor.Current = Cursors.Default
-                If response_tempor = "" Then
-                    MessageBox.Show(errormessage)
-                    Exit Sub
-                End If
                 If MenuItem11.Text = "Manual Mode" Then
                     Timer1.Enabled = True
                     Timer2.Enabled = True
+                End If
+                If response_tempor = "" Then
+                    MessageBox.Show(errormessage)
+                    Exit Sub
                 End If
                 If response_tempor = "protocolfailure" Then
                     MessageBox.Show(langread("A protocol violation occured. Possible reason - your phone is incorrectly selected..."))
@@ -259,6 +259,10 @@ Partial Public Class Form1
             prevtb3 = TextBox3.Text
         Catch
             Cursor.Current = Cursors.Default
+            If MenuItem11.Text = "Manual Mode" Then
+                Timer1.Enabled = True
+                Timer2.Enabled = True
+            End If
             MessageBox.Show(errormessage)
         End Try
     End Sub
@@ -474,8 +478,8 @@ Partial Public Class Form1
                 Catch
                     SerialPort2.Close()
                 End Try
-                If SerialPort.IsOpen = False Then
-                    SerialPort.Close()
+                If SerialPort2.IsOpen = False Then
+                    SerialPort2.Close()
                 End If
             End If
             If autostart = True Then

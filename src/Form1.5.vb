@@ -47,7 +47,7 @@ Partial Public Class Form1
                 Catch
                 End Try
                 Dim nouinf As String = TextBox3.Text
-                If nouinf.IndexOf("*") <> -1 Then nouinf = nouinf.Remove(nouinf.Length - 1, 1)
+                If nouinf.IndexOf("*") <> -1 Then nouinf = nouinf.Remove(nouinf.IndexOf("*"), 1)
                 If nouinf.IndexOf("(!)") <> -1 Then nouinf = nouinf.Remove(nouinf.Length - 3, 3)
                 If nouazona = nouinf Then
                     registryKey.SetValue("DisplayString", TextBox2.Text.Substring(0, TextBox2.Text.IndexOf(",")) + ", " + TextBox3.Text)
@@ -123,7 +123,7 @@ Partial Public Class Form1
             Catch
             End Try
             Dim nouinf As String = TextBox3.Text
-            If nouinf.IndexOf("*") <> -1 Then nouinf = nouinf.Remove(nouinf.Length - 1, 1)
+            If nouinf.IndexOf("*") <> -1 Then nouinf = nouinf.Remove(nouinf.IndexOf("*"), 1)
             If nouinf.IndexOf("(!)") <> -1 Then nouinf = nouinf.Remove(nouinf.Length - 3, 3)
             If nouazona = nouinf Then
                 registryKey.SetValue("DisplayString", TextBox2.Text.Substring(0, TextBox2.Text.IndexOf(",")) + ", " + TextBox3.Text)
@@ -513,8 +513,8 @@ Partial Public Class Form1
                 Catch
                     lacstr = "0"
                 End Try
-                If ccidstr = "0" Or lacstr = "0" Then cellzero = "1-1"
                 cellzero = lacstr + "-" + ccidstr
+                If ccidstr = "0" Or lacstr = "0" Then cellzero = "1-1"
             End If
         End If
 

@@ -134,7 +134,7 @@ Partial Public Class Form1
                 Else
                     sw = System.IO.File.CreateText(mtsfolder + "\database\locations.txt")
                 End If
-                sw.WriteLine(TextBox1.Text + "_" + county + "_" + town + "_" + d1 + vbCrLf)
+                sw.WriteLine(cid + "_" + county + "_" + town + "_" + d1 + vbCrLf)
                 sw.Close()
             Else
                 ' For a known cell, the whole file is rewritten, replacing every line whose first

@@ -361,6 +361,7 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
             webResponse.Close()
             ' An empty reply is treated the same as a failed request.
             If textoresp = "" Then
+                Cursor.Current = Cursors.Default
                 MessageBox.Show(errormessage)
                 Exit Sub
             End If
@@ -388,22 +389,25 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Get a stream to write data to
         Dim CutFilehdl As System.IO.Stream = udtWRequest.GetRequestStream()
         ' Open the file for reading. This file will be transferred to the server.
-        Dim UploadFilehdl As New System.IO.FileStream(localFile, System.IO.FileMode.Open)
+        Dim UploadFilehdl As New System.IO.FileStream(localFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         ' Create a byte-array as buffer.
         Dim Buffer(4096) As Byte
         ' Read returns 0 only at end of stream. A shorter non-zero read is written and the loop
         ' continues.
         Dim readBytes As Int32
-        ' Read the content of the local file
-        readBytes = UploadFilehdl.Read(Buffer, 0, Buffer.Length)
-        ' Continue writing data to the remote server until all data has been transfered
-        While (readBytes > 0)
-            CutFilehdl.Write(Buffer, 0, readBytes)
+        Try
+            ' Read the content of the local file
             readBytes = UploadFilehdl.Read(Buffer, 0, Buffer.Length)
-        End While
-        ' close both the stream to the cutfile and local file
-        UploadFilehdl.Close()
-        CutFilehdl.Close()
+            ' Continue writing data to the remote server until all data has been transfered
+            While (readBytes > 0)
+                CutFilehdl.Write(Buffer, 0, readBytes)
+                readBytes = UploadFilehdl.Read(Buffer, 0, Buffer.Length)
+            End While
+        Finally
+            ' close both the stream to the cutfile and local file
+            UploadFilehdl.Close()
+            CutFilehdl.Close()
+        End Try
         ' Get the response.
         Dim udtWResponse As HttpWebResponse = udtWRequest.GetResponse
         udtWResponse.Close()

@@ -21,7 +21,7 @@ Public Class Form10
     ''' </summary>
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         Dim mkey As RegistryKey
-        Registry.CurrentUser.CreateSubKey("OBMENO")
+        Registry.CurrentUser.CreateSubKey("OBMENO").Close()
         mkey = Registry.CurrentUser.OpenSubKey("OBMENO", True)
 
         mkey.GetValue("vibrate_cell")

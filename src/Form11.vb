@@ -24,7 +24,7 @@ Public Class Form11
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         Dim mkey As RegistryKey
-        Registry.CurrentUser.CreateSubKey("OBMENO")
+        Registry.CurrentUser.CreateSubKey("OBMENO").Close()
         mkey = Registry.CurrentUser.OpenSubKey("OBMENO", True)
         mkey.GetValue("nocells")
         ' Both texts are saved exactly as typed, and Form1 receives the same strings.

@@ -53,7 +53,7 @@ Partial Public Class Form17
             Dim fileparts As String()
             fileparts = Me.TextBox1.Text.Split(New [Char]() {"\"c})
             uploadfile = uploadfile & fileparts(fileparts.Length - 1)
-            mycaller17.myCaller6.UploadFileBinary(Me.TextBox1.Text, uploadimage1 & uploadfile)
+            mycaller17.myCaller6.UploadFileBinary(Me.TextBox1.Text, uploadimage1 & mycaller17.myCaller6.URLEncode(uploadfile))
             Cursor.Current = Cursors.Default
             ' Adds the server file name between "|" delimiters, the same delimiter Label2 tells
             ' the user to keep message text before.
@@ -90,9 +90,11 @@ Partial Public Class Form17
             ' Must match the file name put in TextBox1 above so that Upload can find the photo
             ' afterwards.
             ccd.DefaultFileName = mycaller17.myCaller6.telefon & myfile & ".jpg"
+            ccd.InitialDirectory = "\Storage Card\My Documents\My Pictures"
             ccd.Title = "Quick Picture"
             ccd.Mode = CameraCaptureMode.Still
             ccd.ShowDialog()
+            ccd.Dispose()
 
         Catch
             ' Any failure here, not only a missing runtime, shows this message.

@@ -35,45 +35,45 @@ Public Class Form23
 
         'aici o sa caut formaturi interzise
 
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".php") Then
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".php") Then
             MessageBox.Show("File format is not allowed...")
             Exit Sub
         End If
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".htm") Then
-            MessageBox.Show("File format is not allowed...")
-            Exit Sub
-        End If
-
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".html") Then
-            MessageBox.Show("File format is not allowed...")
-            Exit Sub
-        End If
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".php3") Then
-            MessageBox.Show("File format is not allowed...")
-            Exit Sub
-        End If
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".js") Then
-            MessageBox.Show("File format is not allowed...")
-            Exit Sub
-        End If
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".pl") Then
-            MessageBox.Show("File format is not allowed...")
-            Exit Sub
-        End If
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".perl") Then
-            MessageBox.Show("File format is not allowed...")
-            Exit Sub
-        End If
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".py") Then
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".htm") Then
             MessageBox.Show("File format is not allowed...")
             Exit Sub
         End If
 
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".aspx") Then
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".html") Then
             MessageBox.Show("File format is not allowed...")
             Exit Sub
         End If
-        If (System.IO.Path.GetExtension(TextBox1.Text) = ".asp") Then
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".php3") Then
+            MessageBox.Show("File format is not allowed...")
+            Exit Sub
+        End If
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".js") Then
+            MessageBox.Show("File format is not allowed...")
+            Exit Sub
+        End If
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".pl") Then
+            MessageBox.Show("File format is not allowed...")
+            Exit Sub
+        End If
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".perl") Then
+            MessageBox.Show("File format is not allowed...")
+            Exit Sub
+        End If
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".py") Then
+            MessageBox.Show("File format is not allowed...")
+            Exit Sub
+        End If
+
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".aspx") Then
+            MessageBox.Show("File format is not allowed...")
+            Exit Sub
+        End If
+        If (System.IO.Path.GetExtension(TextBox1.Text).ToLower = ".asp") Then
             MessageBox.Show("File format is not allowed...")
             Exit Sub
         End If
@@ -118,21 +118,24 @@ Public Class Form23
         words = namenew.Split(mychars)
         Dim apelstandard As String
 
-        apelstandard = uploadURL + "??????filename=" + words(words.Length - 1) + "??????user=" + mycaller23.mycaller17.myCaller6.telefon + "??????comment=" + commentnew + "??????password=" + mycaller23.mycaller17.myCaller6.parola
+        apelstandard = uploadURL + "??????filename=" + mycaller23.mycaller17.myCaller6.URLEncode(words(words.Length - 1)) + "??????user=" + mycaller23.mycaller17.myCaller6.telefon + "??????comment=" + mycaller23.mycaller17.myCaller6.URLEncode(commentnew) + "??????password=" + mycaller23.mycaller17.myCaller6.parola
 
         request = DirectCast(WebRequest.Create(apelstandard), HttpWebRequest)
         request.Method = "PUT"
         request.AllowWriteStreamBuffering = True
         requestStream = request.GetRequestStream()
 
-        fileToUpload = New FileStream(localFile, FileMode.Open)
-        numBytesRead = fileToUpload.Read(Buffer, 0, Buffer.Length)
-        Do While (numBytesRead > 0)
-            requestStream.Write(Buffer, 0, numBytesRead)
+        fileToUpload = New FileStream(localFile, FileMode.Open, FileAccess.Read)
+        Try
             numBytesRead = fileToUpload.Read(Buffer, 0, Buffer.Length)
-        Loop
-        fileToUpload.Close()
-        requestStream.Close()
+            Do While (numBytesRead > 0)
+                requestStream.Write(Buffer, 0, numBytesRead)
+                numBytesRead = fileToUpload.Read(Buffer, 0, Buffer.Length)
+            Loop
+        Finally
+            fileToUpload.Close()
+            requestStream.Close()
+        End Try
         response = DirectCast(request.GetResponse(), HttpWebResponse)
         responseFromserverStream = New StreamReader(response.GetResponseStream, Encoding.ASCII)
         responseFromServer = responseFromserverStream.ReadToEnd()

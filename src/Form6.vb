@@ -50,7 +50,7 @@ Public Class Form6
                 Cursor.Current = Cursors.WaitCursor
                 Dim request2 As System.Net.HttpWebRequest
 
-                request2 = CType(WebRequest.Create("http://" + myCaller6.ip + "/v" + myCaller6.protocol + "msg" + myCaller6.telefon + "^" + TextBox1.Text + "^" + TextBox2.Text + "^" + myCaller6.parola), HttpWebRequest)
+                request2 = CType(WebRequest.Create("http://" + myCaller6.ip + "/v" + myCaller6.protocol + "msg" + myCaller6.telefon + "^" + TextBox1.Text + "^" + myCaller6.URLEncode(TextBox2.Text) + "^" + myCaller6.parola), HttpWebRequest)
 
                 Dim response2 As System.Net.HttpWebResponse
                 Dim reader2 As StreamReader

@@ -1,8 +1,9 @@
 ' Stand-ins for the phone's devices that cannot be had here: OpenNETCF.WindowsCE.Forms.Vibrate
 ' (prints), OpenNETCF.Windows.Forms.OpenFileDialog (WinForms' dialog), the Windows Mobile camera
-' (a blank placeholder picture), contact chooser (contacts from the text file in the setting
-' OBMENO_CONTACTS, lines name|im2|email|mobile), SMS (prints) and the TeoGPos radio layer (the
-' serving cell LAC-CID read from the file in the setting OBMENO_CELLFILE on each query).
+' (a blank placeholder picture in its InitialDirectory), contact chooser (contacts from the text
+' file in the setting OBMENO_CONTACTS, lines name|im2|email|mobile), SMS (prints) and the TeoGPos
+' radio layer (the serving cell LAC-CID read from the file in the setting OBMENO_CELLFILE on each
+' query).
 Namespace OpenNETCF.WindowsCE.Forms
     Public Class Vibrate
         Public Shared Sub Play()
@@ -42,14 +43,17 @@ Namespace Microsoft.WindowsMobile.Forms
     End Enum
 
     Public Class CameraCaptureDialog
+        Inherits System.ComponentModel.Component
         Public Owner As Control
         Public DefaultFileName As String
+        ' The device saves its pictures here unless the caller names another folder.
+        Public InitialDirectory As String = "\My Documents\My Pictures"
         Public Title As String
         Public Resolution As System.Drawing.Size = New System.Drawing.Size(320, 240)
         Public Mode As CameraCaptureMode
 
         Public Function ShowDialog() As DialogResult
-            Dim folder As String = "\Storage Card\My Documents\My Pictures\".Replace("\", "/")
+            Dim folder As String = (InitialDirectory & "\").Replace("\", "/")
             Directory.CreateDirectory(folder)
             Using picture As New System.Drawing.Bitmap(Resolution.Width, Resolution.Height)
                 picture.Save(folder & DefaultFileName, System.Drawing.Imaging.ImageFormat.Jpeg)

@@ -166,7 +166,7 @@ Public Class FeatureTests
 
     <Fact>
     Public Sub TakePictureSavesTheCellsPicture()
-        Dim picture As String = "/Storage Card/My Documents/My Pictures/200-6699.jpg"
+        Dim picture As String = "/My Documents/My Pictures/200-6699.jpg"
         If File.Exists(picture) Then File.Delete(picture)
         Dim f As Form1 = Main("200-6699", False)
         f.MenuItem8.PerformClick()

@@ -84,11 +84,13 @@ Public Class LocationTests
             Finish(add)
             Finish(f)
         End Using
-        ' the server cannot be reached
+        ' the server cannot be reached: auto mode goes on
         Dim g As Form1 = Start("200-6699")
         g.MenuItem1.PerformClick()
+        g.MenuItem11.PerformClick()
         g.MenuItem3.PerformClick()
         Assert.Equal(g.errormessage, Shown.Single())
+        Assert.True(g.Timer1.Enabled AndAlso g.Timer2.Enabled)
         Finish(g)
     End Sub
 

@@ -66,6 +66,8 @@ Public Class MessageTests
             Assert.Equal({"bob"}, File.ReadAllLines(db + "contacts.txt"))
             Assert.Equal("bob", w.ComboBox1.Items(0))
             Assert.Equal("bob", f.usertomsg)
+            Write(f, "bob", "Tea & cake at #2, 5+1 pm").MenuItem3.PerformClick()
+            Assert.Contains("|Tea & cake at #2, 5+1 pm|", Server.Ask("http://location-server.example/v015rmsbob_pw"))
             ' The server's other reply words, and the checks before sending.
             Write(f, "zed", "hi").MenuItem3.PerformClick()
             Assert.Equal("Unable to find the specified username...", Shown.Last())
@@ -192,12 +194,13 @@ Public Class MessageTests
             ' Mobile Share: the fixed address is reached through the proxy only.
             a.MenuItem6.PerformClick()
             Dim m As Form23 = Child(a, "myform23")
-            m.TextBox1.Text = file.Replace("/", "\") + ".txt"
+            IO.File.WriteAllText(file + " #2.txt", "notes")
+            m.TextBox1.Text = file.Replace("/", "\") + " #2.txt"
             m.TextBox4.Text = "my notes"
             m.MenuItem4.PerformClick()
             Assert.Equal("File succesfully uploaded...", Shown.Last())
-            Assert.EndsWith("|http://location-server.example/mobileshare/" + name + "|", w.TextBox2.Text)
-            Assert.Contains(s.Log, Function(l) l.StartsWith("-> PUT http://203.0.113.10:90/mobileshare/getfile.php??????filename=" + name))
+            Assert.EndsWith("|http://location-server.example/mobileshare/" + Path.GetFileName(file) + " #2.txt|", w.TextBox2.Text)
+            Assert.Contains(s.Log, Function(l) l.StartsWith("-> PUT http://203.0.113.10:90/mobileshare/getfile.php??????filename=" + Path.GetFileName(file) + "%20%232.txt??????user=alice??????comment=my%20notes"))
             Finish(f)
         End Using
     End Sub

@@ -78,7 +78,6 @@ Public Class StartTests
         Assert.Equal("", f.getcell("200-6699"))
         f.TextBox1.Text = "200-6699"
         f.savecell("200-6699", "Bucuresti", "Sector 1", "Old Town010000")
-        f.TextBox1.Text = "200-6700"
         f.savecell("200-6700", "Bucuresti", "Sector 2", "Obor000000")
         f.savecell("200-6699", "Bucuresti", "Sector 1", "Centre100000")
         Assert.True(f.cellexists("200-6699"))
