@@ -226,7 +226,7 @@ Partial Public Class Form1
         Dim tmp_latitude, tmp_longitude, msg As String
         Dim split() As String
         Dim display As String = ""
-        Dim msgc, msgn, msgg, msggsm, msgbt, msgwifi, msggps As Boolean
+        Dim extra, fromcache, friendinarea, newmessages, signposts, transport, picture As Boolean
         If MenuItem11.Text = "Manual Mode" Then
             Dim registryKey As OpenNETCF.Win32.RegistryKey
             registryKey = OpenNETCF.Win32.Registry.CurrentUser.OpenSubKey("Software\RegDispPlugin", True)
@@ -297,7 +297,7 @@ Partial Public Class Form1
                 msg = responsedata
 
             Catch
-                msgn = 1
+                fromcache = True
                 msg = getcell(TextBox1.Text)
                 If MenuItem11.Text = "Manual Mode" Then
                     Dim registryKey As OpenNETCF.Win32.RegistryKey
@@ -353,14 +353,14 @@ Partial Public Class Form1
         End If
 
         TextBox2.Text = tmp_latitude + ", " + tmp_longitude
-        If msg.Substring(msg.Length - 6, 1) = "1" Then msggsm = True
-        If msg.Substring(msg.Length - 5, 1) = "1" Then msggps = True
-        If msg.Substring(msg.Length - 4, 1) = "1" Then msgbt = True
-        If msg.Substring(msg.Length - 3, 1) = "1" Then msgwifi = True
-        If msg.Substring(msg.Length - 2, 1) = "1" Then msgg = True
-        If msg.Substring(msg.Length - 1, 1) = "1" Then msgc = True
+        If msg.Substring(msg.Length - 6, 1) = "1" Then newmessages = True
+        If msg.Substring(msg.Length - 5, 1) = "1" Then picture = True
+        If msg.Substring(msg.Length - 4, 1) = "1" Then signposts = True
+        If msg.Substring(msg.Length - 3, 1) = "1" Then transport = True
+        If msg.Substring(msg.Length - 2, 1) = "1" Then friendinarea = True
+        If msg.Substring(msg.Length - 1, 1) = "1" Then extra = True
         TextBox3.Text = msg.Substring(0, msg.Length - 6)
-        If msggps = False Then
+        If picture = False Then
             If nopic = True Then
                 InTheHand.Sound.Play(mtsfolder + "\sounds\no_pic.wv")
             End If
@@ -370,7 +370,7 @@ Partial Public Class Form1
             PictureBox12.Visible = False
             PictureBox2.Visible = True
         End If
-        If msgg = True Then
+        If friendinarea = True Then
             TextBox3.Text = TextBox3.Text + " / a friend is in the area"
             PictureBox15.Visible = False
             PictureBox5.Visible = True
@@ -378,7 +378,7 @@ Partial Public Class Form1
                 InTheHand.Sound.Play(mtsfolder + "\sounds\user_in_area.wv")
             End If
         End If
-        If msggsm = True Then
+        If newmessages = True Then
             TextBox3.Text = TextBox3.Text + " / you have new messages"
             PictureBox11.Visible = False
             PictureBox1.Visible = True
@@ -395,19 +395,19 @@ Partial Public Class Form1
             End If
 
         End If
-        If msgbt = True Then
+        If signposts = True Then
             PictureBox13.Visible = False
             PictureBox3.Visible = True
         End If
-        If msgwifi = True Then
+        If transport = True Then
             PictureBox14.Visible = False
             PictureBox4.Visible = True
         End If
-        If msgc = True Then
+        If extra = True Then
             PictureBox16.Visible = False
             PictureBox6.Visible = True
         End If
-        If msgn Then
+        If fromcache Then
             If comfailure = True Then
                 InTheHand.Sound.Play(mtsfolder + "\sounds\com_failure.wv")
             End If

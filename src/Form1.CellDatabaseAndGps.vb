@@ -571,12 +571,12 @@ Partial Public Class Form1
                     Dim town As String
                     Dim county As String
                     Dim options As String
-                    Dim message As Boolean
-                    Dim camera As Boolean
-                    Dim highslide As Boolean
-                    Dim fuel As Boolean
-                    Dim fire As Boolean
-                    Dim [friend] As Boolean
+                    Dim newmessages As Boolean
+                    Dim picture As Boolean
+                    Dim signposts As Boolean
+                    Dim transport As Boolean
+                    Dim extra As Boolean
+                    Dim friendinarea As Boolean
                     Try
                         cell = getcell(TextBox1.Text)
                         Dim celltext As String
@@ -588,33 +588,33 @@ Partial Public Class Form1
                         TextBox2.Text = county + ", " + town
 
                         ' The last six characters of the description are flags, in this order:
-                        ' message, camera, highslide, fuel, friend, fire. The text before them is
-                        ' shown. Example: "Centre010011" shows "Centre" and sets camera, friend
-                        ' and fire. A description shorter than six characters throws, and the rest
-                        ' of the update is skipped.
+                        ' new messages, picture, sign posts, transport, a friend in the area,
+                        ' extra. The text before them is shown. Example: "Centre010011" shows
+                        ' "Centre" and sets picture, friend and extra. A description shorter than
+                        ' six characters throws, and the rest of the update is skipped.
                         TextBox3.Text = options.Substring(0, options.Length - 6)
                         If options.Substring(options.Length - 6, 1) = "1" Then
-                            message = True
+                            newmessages = True
                         End If
                         If options.Substring(options.Length - 5, 1) = "1" Then
-                            camera = True
+                            picture = True
                         End If
                         If options.Substring(options.Length - 4, 1) = "1" Then
-                            highslide = True
+                            signposts = True
                         End If
                         If options.Substring(options.Length - 3, 1) = "1" Then
-                            fuel = True
+                            transport = True
                         End If
                         If options.Substring(options.Length - 2, 1) = "1" Then
-                            [friend] = True
+                            friendinarea = True
                         End If
                         If options.Substring(options.Length - 1, 1) = "1" Then
-                            fire = True
+                            extra = True
                         End If
                         TextBox3.Text = options.Substring(0, options.Length - 6)
                         ' This handler only switches icons on: it hides the grey PictureBox of
                         ' each pair and shows the lit one.
-                        If camera = False Then
+                        If picture = False Then
                             If nopic = True Then
                                 InTheHand.Sound.Play(mtsfolder + "\sounds\no_pic.wv")
                             End If
@@ -624,13 +624,13 @@ Partial Public Class Form1
                             PictureBox12.Visible = False
                             PictureBox2.Visible = True
                         End If
-                        If [friend] = True Then
+                        If friendinarea = True Then
                             TextBox3.Text = TextBox3.Text + " / " + "a friend is in the area"
                             PictureBox15.Visible = False
                             PictureBox5.Visible = True
                             If soundusers = True Then InTheHand.Sound.Play(mtsfolder + "\sounds\user_in_area.wv")
                         End If
-                        If message = True Then
+                        If newmessages = True Then
                             TextBox3.Text = TextBox3.Text + " / " + "you have new messages"
                             PictureBox11.Visible = False
                             PictureBox1.Visible = True
@@ -650,15 +650,15 @@ Partial Public Class Form1
                                 End If
                             End If
                         End If
-                        If highslide = True Then
+                        If signposts = True Then
                             PictureBox13.Visible = False
                             PictureBox3.Visible = True
                         End If
-                        If fuel = True Then
+                        If transport = True Then
                             PictureBox14.Visible = False
                             PictureBox4.Visible = True
                         End If
-                        If fire = True Then
+                        If extra = True Then
                             PictureBox16.Visible = False
                             PictureBox6.Visible = True
                         End If

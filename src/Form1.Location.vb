@@ -94,8 +94,8 @@ Partial Public Class Form1
         End If
         MenuItem10.Enabled = False
         Dim mylistcell, myareacode_temp As String
-        Dim unread, read, forwarded As Boolean
-        Dim missedv, missedm, ebu As Boolean
+        Dim newmessages, picture, friendinarea As Boolean
+        Dim signposts, transport, extra As Boolean
         Try
             Dim mySql As String
             Dim myareacode As String
@@ -182,41 +182,37 @@ Partial Public Class Form1
                 savecell(TextBox1.Text, mylistcell, myareacode, mycell1)
             End If
             TextBox2.Text = mylistcell + ", " + myareacode
-            'unread = True if there are new messages
-            'read = True if there is an area to do
-            'forwarded = True if there are users in the area
-            'missedm = True if there are missed calls
-            'missedv = True if there is voice mail
-            'ebu = True if you can send email
+            'the last six characters are flags: new messages, picture, sign posts, transport,
+            'a friend in the area, extra
             If myareacode_temp.Substring(myareacode_temp.Length - 6, 1) = "1" Then
-                unread = True
+                newmessages = True
             End If
             If myareacode_temp.Substring(myareacode_temp.Length - 5, 1) = "1" Then
-                read = True
+                picture = True
             End If
             If myareacode_temp.Substring(myareacode_temp.Length - 4, 1) = "1" Then
-                missedv = True
+                signposts = True
             End If
             If myareacode_temp.Substring(myareacode_temp.Length - 3, 1) = "1" Then
-                missedm = True
+                transport = True
             End If
             If myareacode_temp.Substring(myareacode_temp.Length - 2, 1) = "1" Then
-                forwarded = True
+                friendinarea = True
             End If
             If myareacode_temp.Substring(myareacode_temp.Length - 1, 1) = "1" Then
-                ebu = True
+                extra = True
             End If
             TextBox3.Text = myareacode_temp.Substring(0, myareacode_temp.Length - 6)
-            If read = False And nopic = True Then
+            If picture = False And nopic = True Then
                 InTheHand.Sound.Play(mtsfolder + "\sounds\no_pic.wv")
             End If
-            If read = True Then
+            If picture = True Then
                 TextBox3.Text = TextBox3.Text + "*"
                 MenuItem10.Enabled = True
                 PictureBox12.Visible = False
                 PictureBox2.Visible = True
             End If
-            If forwarded = True Then
+            If friendinarea = True Then
                 TextBox3.Text = TextBox3.Text + " / a friend is in the area"
                 PictureBox15.Visible = False
                 PictureBox5.Visible = True
@@ -224,7 +220,7 @@ Partial Public Class Form1
                     InTheHand.Sound.Play(mtsfolder + "\sounds\user_in_area.wv")
                 End If
             End If
-            If unread = True Then
+            If newmessages = True Then
                 TextBox3.Text = TextBox3.Text + " / you have new messages"
                 PictureBox11.Visible = False
                 PictureBox1.Visible = True
@@ -237,15 +233,15 @@ Partial Public Class Form1
                     InTheHand.Sound.Play(mtsfolder + "\sounds\new_message.wv")
                 End If
             End If
-            If missedv = True Then
+            If signposts = True Then
                 PictureBox13.Visible = False
                 PictureBox3.Visible = True
             End If
-            If missedm = True Then
+            If transport = True Then
                 PictureBox14.Visible = False
                 PictureBox4.Visible = True
             End If
-            If ebu = True Then
+            If extra = True Then
                 PictureBox16.Visible = False
                 PictureBox6.Visible = True
             End If

@@ -38,31 +38,25 @@ Partial Public Class Form1
             cell = stringsarray(2)
             TextBox2.Text = l1 & ", " & l2
             ' The last six characters of the cell part are one-character flags, each on only when
-            ' it is "1". For "ABC101010" the text is "ABC", with esp, pol and help_fr on and not,
-            ' sms and roc off.
-            Dim espreadvalue As String = cell.Substring(cell.Length - 6, 1)
-            Dim notpreadvalue As String = cell.Substring(cell.Length - 5, 1)
-            Dim polpreadvalue As String = cell.Substring(cell.Length - 4, 1)
-            Dim smspreadvalue As String = cell.Substring(cell.Length - 3, 1)
-            Dim help_preadvalue As String = cell.Substring(cell.Length - 2, 1)
-            Dim rocornewvalue As String = cell.Substring(cell.Length - 1, 1)
-            Dim esp As Boolean
-            Dim [not] As Boolean
-            Dim pol As Boolean
-            Dim sms As Boolean
-            Dim help_fr As Boolean
-            Dim roc As Boolean
-            If espreadvalue = "1" Then esp = True
-            If notpreadvalue = "1" Then [not] = True
-            If polpreadvalue = "1" Then pol = True
-            If smspreadvalue = "1" Then sms = True
-            If help_preadvalue = "1" Then help_fr = True
-            If rocornewvalue = "1" Then roc = True
+            ' it is "1". For "ABC101010" the text is "ABC", with new messages, sign posts and a
+            ' friend in the area on, and picture, transport and extra off.
+            Dim newmessages As Boolean
+            Dim picture As Boolean
+            Dim signposts As Boolean
+            Dim transport As Boolean
+            Dim friendinarea As Boolean
+            Dim extra As Boolean
+            If cell.Substring(cell.Length - 6, 1) = "1" Then newmessages = True
+            If cell.Substring(cell.Length - 5, 1) = "1" Then picture = True
+            If cell.Substring(cell.Length - 4, 1) = "1" Then signposts = True
+            If cell.Substring(cell.Length - 3, 1) = "1" Then transport = True
+            If cell.Substring(cell.Length - 2, 1) = "1" Then friendinarea = True
+            If cell.Substring(cell.Length - 1, 1) = "1" Then extra = True
             TextBox3.Text = cell.Substring(0, cell.Length - 6)
-            If [not] = False Then
+            If picture = False Then
                 If nopic Then InTheHand.Sound.Play(mtsfolder + "\sounds\no_pic.wv")
             End If
-            If [not] = True Then
+            If picture = True Then
                 ' Suffixes are appended in a fixed order (asterisk, friend, messages). They become
                 ' part of the text compared with prevtb3, so a flag change alone also counts as a
                 ' change for vibration.
@@ -75,7 +69,7 @@ Partial Public Class Form1
             End If
 
 
-            If help_fr = True Then
+            If friendinarea = True Then
                 TextBox3.Text = TextBox3.Text & " / a friend is in the area"
                 PictureBox15.Visible = False
                 PictureBox5.Visible = True
@@ -83,7 +77,7 @@ Partial Public Class Form1
             End If
 
 
-            If esp = True Then
+            If newmessages = True Then
                 TextBox3.Text = TextBox3.Text & " / you have new messages"
                 PictureBox11.Visible = False
                 PictureBox1.Visible = True
@@ -105,18 +99,18 @@ Partial Public Class Form1
                 End If
             End If
 
-            If pol = True Then
+            If signposts = True Then
                 PictureBox13.Visible = False
                 PictureBox3.Visible = True
             End If
 
 
-            If sms = True Then
+            If transport = True Then
                 PictureBox14.Visible = False
                 PictureBox4.Visible = True
             End If
 
-            If roc = True Then
+            If extra = True Then
                 PictureBox16.Visible = False
                 PictureBox6.Visible = True
             End If
