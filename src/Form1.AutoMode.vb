@@ -223,7 +223,7 @@ Partial Public Class Form1
         PictureBox6.Visible = False
         PictureBox16.Visible = True
 
-        Dim tmp_latitude, tmp_longitude, msg As String
+        Dim county, town, msg As String
         Dim split() As String
         Dim display As String = ""
         Dim extra, fromcache, friendinarea, newmessages, signposts, transport, picture As Boolean
@@ -342,17 +342,17 @@ Partial Public Class Form1
             End If
         End If
         split = msg.Split("_")
-        tmp_latitude = split(0)
-        tmp_longitude = split(1)
+        county = split(0)
+        town = split(1)
         msg = split(2)
         If MenuItem18.Text = "Work Offline" Then
             Dim auxmsg As String = msg
             auxmsg = msg.Substring(0, msg.Length - 6)
             auxmsg = auxmsg + "0" + msg.Substring(msg.Length - 5, 1) + msg.Substring(msg.Length - 4, 1) + msg.Substring(msg.Length - 3, 1) + "0" + msg.Substring(msg.Length - 1, 1)
-            savecell(TextBox1.Text, tmp_latitude, tmp_longitude, auxmsg)
+            savecell(TextBox1.Text, county, town, auxmsg)
         End If
 
-        TextBox2.Text = tmp_latitude + ", " + tmp_longitude
+        TextBox2.Text = county + ", " + town
         If msg.Substring(msg.Length - 6, 1) = "1" Then newmessages = True
         If msg.Substring(msg.Length - 5, 1) = "1" Then picture = True
         If msg.Substring(msg.Length - 4, 1) = "1" Then signposts = True

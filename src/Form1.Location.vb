@@ -93,12 +93,12 @@ Partial Public Class Form1
             Exit Sub
         End If
         MenuItem10.Enabled = False
-        Dim mylistcell, myareacode_temp As String
+        Dim county, description As String
         Dim newmessages, picture, friendinarea As Boolean
         Dim signposts, transport, extra As Boolean
         Try
-            Dim mySql As String
-            Dim myareacode As String
+            Dim place As String
+            Dim town As String
             If MenuItem18.Text = "Work Offline" Then
                 Cursor.Current = Cursors.WaitCursor
                 If gpscomport = 0 Then
@@ -151,10 +151,10 @@ Partial Public Class Form1
                     myform2.Text = langread("Add New location")
                     Exit Sub
                 End If
-                mySql = response_tempor
+                place = response_tempor
             Else
-                mySql = getcell(TextBox1.Text)
-                If mySql = "" Then
+                place = getcell(TextBox1.Text)
+                If place = "" Then
                     MessageBox.Show(langread("This cellid is not present in the local database. Please insert information about this cellid."))
                     If myform2 Is Nothing Then
                         myform2 = New Form2()
@@ -171,38 +171,38 @@ Partial Public Class Form1
             End If
 
 
-            Dim mydata() As String = mySql.Split("_"c)
-            mylistcell = mydata(0)
-            myareacode = mydata(1)
-            myareacode_temp = mydata(2)
+            Dim mydata() As String = place.Split("_"c)
+            county = mydata(0)
+            town = mydata(1)
+            description = mydata(2)
             If MenuItem18.Text = "Work Offline" Then
-                Dim mycell1 As String = myareacode_temp
-                mycell1 = myareacode_temp.Substring(0, myareacode_temp.Length - 6)
-                mycell1 = mycell1 + "0" + myareacode_temp.Substring(myareacode_temp.Length - 5, 1) + myareacode_temp.Substring(myareacode_temp.Length - 4, 1) + myareacode_temp.Substring(myareacode_temp.Length - 3, 1) + "0" + myareacode_temp.Substring(myareacode_temp.Length - 1, 1)
-                savecell(TextBox1.Text, mylistcell, myareacode, mycell1)
+                Dim mycell1 As String = description
+                mycell1 = description.Substring(0, description.Length - 6)
+                mycell1 = mycell1 + "0" + description.Substring(description.Length - 5, 1) + description.Substring(description.Length - 4, 1) + description.Substring(description.Length - 3, 1) + "0" + description.Substring(description.Length - 1, 1)
+                savecell(TextBox1.Text, county, town, mycell1)
             End If
-            TextBox2.Text = mylistcell + ", " + myareacode
+            TextBox2.Text = county + ", " + town
             'the last six characters are flags: new messages, picture, sign posts, transport,
             'a friend in the area, extra
-            If myareacode_temp.Substring(myareacode_temp.Length - 6, 1) = "1" Then
+            If description.Substring(description.Length - 6, 1) = "1" Then
                 newmessages = True
             End If
-            If myareacode_temp.Substring(myareacode_temp.Length - 5, 1) = "1" Then
+            If description.Substring(description.Length - 5, 1) = "1" Then
                 picture = True
             End If
-            If myareacode_temp.Substring(myareacode_temp.Length - 4, 1) = "1" Then
+            If description.Substring(description.Length - 4, 1) = "1" Then
                 signposts = True
             End If
-            If myareacode_temp.Substring(myareacode_temp.Length - 3, 1) = "1" Then
+            If description.Substring(description.Length - 3, 1) = "1" Then
                 transport = True
             End If
-            If myareacode_temp.Substring(myareacode_temp.Length - 2, 1) = "1" Then
+            If description.Substring(description.Length - 2, 1) = "1" Then
                 friendinarea = True
             End If
-            If myareacode_temp.Substring(myareacode_temp.Length - 1, 1) = "1" Then
+            If description.Substring(description.Length - 1, 1) = "1" Then
                 extra = True
             End If
-            TextBox3.Text = myareacode_temp.Substring(0, myareacode_temp.Length - 6)
+            TextBox3.Text = description.Substring(0, description.Length - 6)
             If picture = False And nopic = True Then
                 InTheHand.Sound.Play(mtsfolder + "\sounds\no_pic.wv")
             End If

@@ -12,7 +12,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Parses the lookup result for the cell in TextBox1 as "l1_l2_cell" and updates the text
+    ''' Parses the lookup result for the cell in TextBox1 as "county_town_cell" and updates the text
     ''' boxes, icons, sounds and vibration. If cellexists is False it runs Timer1_Tick instead and
     ''' returns without touching prevtb3.
     ''' </summary>
@@ -25,18 +25,14 @@ Partial Public Class Form1
         End If
 
         Try
-            Dim celllocation As String = getcell(TextBox1.Text)
-
-
-            Dim locatie = celllocation
             ' Fewer than three "_"-separated parts, or a cell part shorter than six characters,
             ' throws. The empty Catch swallows it, so the screen keeps whatever was set before the
             ' failure.
-            Dim stringsarray() As String = locatie.Split("_"c)
-            Dim l1 = stringsarray(0)
-            Dim l2 = stringsarray(1)
+            Dim stringsarray() As String = getcell(TextBox1.Text).Split("_"c)
+            Dim county = stringsarray(0)
+            Dim town = stringsarray(1)
             cell = stringsarray(2)
-            TextBox2.Text = l1 & ", " & l2
+            TextBox2.Text = county & ", " & town
             ' The last six characters of the cell part are one-character flags, each on only when
             ' it is "1". For "ABC101010" the text is "ABC", with new messages, sign posts and a
             ' friend in the area on, and picture, transport and extra off.
