@@ -346,8 +346,7 @@ Partial Public Class Form1
         town = split(1)
         msg = split(2)
         If MenuItem18.Text = "Work Offline" Then
-            Dim auxmsg As String = msg
-            auxmsg = msg.Substring(0, msg.Length - 6)
+            Dim auxmsg As String = msg.Substring(0, msg.Length - 6)
             auxmsg = auxmsg + "0" + msg.Substring(msg.Length - 5, 1) + msg.Substring(msg.Length - 4, 1) + msg.Substring(msg.Length - 3, 1) + "0" + msg.Substring(msg.Length - 1, 1)
             savecell(TextBox1.Text, county, town, auxmsg)
         End If

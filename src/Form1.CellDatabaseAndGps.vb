@@ -9,8 +9,7 @@ Partial Public Class Form1
         ' Gives the modem time to send the rest of its reply before the buffer is read.
         Threading.Thread.Sleep(100)
         Try
-            Dim buffer(SerialPort.InBufferCount - 1) As Byte
-            buffer = SerialPort.Input
+            Dim buffer() As Byte = SerialPort.Input
             If buffer.Length > 0 Then
                 bigstring += System.Text.Encoding.ASCII.GetString(buffer, 0, buffer.Length)
             End If
@@ -25,11 +24,9 @@ Partial Public Class Form1
 
         Dim posn As Integer
         Dim ridc As String
-        Dim ig As String
         Try
 
-            ig = bigstring
-            posn = ig.IndexOf(ControlChars.Quote)
+            posn = bigstring.IndexOf(ControlChars.Quote)
             ' No quote, or one at the very start, exits. bigstring is kept, so the next event
             ' tries again.
             If posn < 2 Then
@@ -38,15 +35,15 @@ Partial Public Class Form1
 
             ' The +CREG reply carries two quoted hex fields. The first four characters after the
             ' first quote are the first field, e.g. "00C8" gives 200.
-            ridc = ig.Substring(posn + 1, 4)
+            ridc = bigstring.Substring(posn + 1, 4)
             final = Hex2Dec(ridc).ToString
 
             ' The second field normally starts 8 characters after the quote (closing quote, comma,
             ' opening quote in between). When comport is 9 it is read one character later.
             If comport <> 9 Then
-                ridc = ig.Substring(posn + 8, 4)
+                ridc = bigstring.Substring(posn + 8, 4)
             Else
-                ridc = ig.Substring(posn + 9, 4)
+                ridc = bigstring.Substring(posn + 9, 4)
             End If
             ' final becomes both fields in decimal joined by "-", e.g. "00C8" and "1A2B" give
             ' "200-6699".
@@ -124,9 +121,6 @@ Partial Public Class Form1
     ''' </summary>
     Sub savecell(ByVal cid, ByVal county, ByVal town, ByVal desc)
         Try
-            Dim d1 As String
-            d1 = desc
-            d1 = d1.Substring(0, d1.Length)
             If cellexists(cid) = False Then
                 Dim sw As IO.StreamWriter
                 If System.IO.File.Exists(mtsfolder + "\database\locations.txt") = True Then
@@ -134,7 +128,7 @@ Partial Public Class Form1
                 Else
                     sw = System.IO.File.CreateText(mtsfolder + "\database\locations.txt")
                 End If
-                sw.WriteLine(cid + "_" + county + "_" + town + "_" + d1 + vbCrLf)
+                sw.WriteLine(cid + "_" + county + "_" + town + "_" + desc + vbCrLf)
                 sw.Close()
             Else
                 ' For a known cell, the whole file is rewritten, replacing every line whose first
@@ -155,7 +149,7 @@ Partial Public Class Form1
                             line = "error"
                         End Try
                         If line = cid Then
-                            sb.Append(cid + "_" + county + "_" + town + "_" + d1 + vbCrLf)
+                            sb.Append(cid + "_" + county + "_" + town + "_" + desc + vbCrLf)
                         Else
                             sb.Append(part + vbCrLf)
                         End If
@@ -185,13 +179,9 @@ Partial Public Class Form1
                 Dim sr As New System.IO.StreamReader(mtsfolder + "\database\locations.txt")
                 Dim line As String
                 Dim pbuff() As String
-                Dim rawline As String
-                Dim towncounty As String
-                towncounty = ""
                 cellexists = False
                 While sr.Peek() >= 0
-                    rawline = sr.ReadLine
-                    line = rawline
+                    line = sr.ReadLine
                     pbuff = line.Split("_")
                     line = pbuff(0)
                     If (line = cid) Then
@@ -221,13 +211,9 @@ Partial Public Class Form1
                 Dim sr As New System.IO.StreamReader(mtsfolder + "\database\locations.txt")
                 Dim line As String
                 Dim pbuff() As String
-                Dim rawline As String
-                Dim towncounty As String
-                towncounty = ""
                 getcell = ""
                 While sr.Peek() >= 0
-                    rawline = sr.ReadLine
-                    line = rawline
+                    line = sr.ReadLine
                     pbuff = line.Split("_")
                     line = pbuff(0)
                     If (line = cid) Then
@@ -256,8 +242,7 @@ Partial Public Class Form1
         ta = Now
         Dim sx As String
         Try
-            Dim buffer(SerialPort2.InBufferCount - 1) As Byte
-            buffer = SerialPort2.Input
+            Dim buffer() As Byte = SerialPort2.Input
             sx = ""
             If buffer.Length > 0 Then
                 sx = System.Text.Encoding.ASCII.GetString(buffer, 0, buffer.Length)
@@ -360,16 +345,14 @@ Partial Public Class Form1
             End Try
         End If
 
-        Dim gpsspeedkmh As String
         Dim spk As Double
 
         If (words(7) <> "") Then
             Try
-                gpsspeedkmh = words(7)
                 ' Only the first three characters of the knots field are used, e.g. "012.5" gives
                 ' 12 kn * 1.852 = 22.224, rounded to 22 km/h. A field shorter than three
                 ' characters throws and sets the error text.
-                spk = CDbl(gpsspeedkmh.Substring(0, 3))
+                spk = CDbl(words(7).Substring(0, 3))
                 spk = spk * 1.852
                 spk = Math.Round(spk)
                 gpsspeed = spk.ToString
@@ -378,11 +361,9 @@ Partial Public Class Form1
             End Try
         End If
         If (words(2) <> "") Then
-            Dim tempgpsfixed As String
-            tempgpsfixed = words(2)
             ' Status "A" only moves "Fix lost" to "Fixing position...". Timer5 promotes that to
             ' "Fix obtained". "V" drops straight back to "Fix lost".
-            Select Case tempgpsfixed
+            Select Case words(2)
                 Case "A"
                     If gpsfixed = "Fix lost" Then
                         gpsfixed = "Fixing position..."
@@ -579,9 +560,7 @@ Partial Public Class Form1
                     Dim friendinarea As Boolean
                     Try
                         cell = getcell(TextBox1.Text)
-                        Dim celltext As String
-                        celltext = cell
-                        cellparts = celltext.Split("_")
+                        cellparts = cell.Split("_")
                         county = cellparts(0)
                         town = cellparts(1)
                         options = cellparts(2)

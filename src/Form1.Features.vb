@@ -335,17 +335,13 @@ Partial Public Class Form1
 
     Function langread(ByVal aphrase As String) As String
         If clang = "english" Then Return aphrase
-        Dim returnxml As String
         Dim returnxmla As String
-        returnxml = ""
         returnxmla = aphrase
         aphrase = aphrase.Replace(" ", "_")
         aphrase = aphrase.Replace(",", "-")
         aphrase = aphrase.Replace("/", "#")
         Dim tempArrayList As Collection = clsXMLCfgFile.GetConfigInfo(clang, aphrase, returnxmla)
-        Dim returnvalue As New StringBuilder
-        returnvalue.Append(CStr(tempArrayList.Item(1)))
-        langread = returnvalue.ToString
+        langread = CStr(tempArrayList.Item(1))
     End Function
 
     Private Sub changelabels()

@@ -49,7 +49,7 @@ Partial Public Class Form1
                 End If
                 TextBox1.Text = mycell
             Else
-                Dim mycell As String = getbestcell()
+                getbestcell()
             End If
         Catch
         End Try
@@ -176,8 +176,7 @@ Partial Public Class Form1
             town = mydata(1)
             description = mydata(2)
             If MenuItem18.Text = "Work Offline" Then
-                Dim mycell1 As String = description
-                mycell1 = description.Substring(0, description.Length - 6)
+                Dim mycell1 As String = description.Substring(0, description.Length - 6)
                 mycell1 = mycell1 + "0" + description.Substring(description.Length - 5, 1) + description.Substring(description.Length - 4, 1) + description.Substring(description.Length - 3, 1) + "0" + description.Substring(description.Length - 1, 1)
                 savecell(TextBox1.Text, county, town, mycell1)
             End If
@@ -444,11 +443,7 @@ Partial Public Class Form1
             comfailure = myreg.GetValue("com_failure", False)
             autoget = myreg.GetValue("autoget2", False)
             autonew = myreg.GetValue("autonew2", False)
-            Dim coduri As String
-            coduri = System.Reflection.Assembly.GetExecutingAssembly.Location
-            Dim folder As String = System.IO.Path.GetDirectoryName(coduri)
-            mtsfolder = folder
-            clang = myreg.GetValue("clang", "english")
+            mtsfolder = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
             nopic = myreg.GetValue("nopic", False)
             tz = myreg.GetValue("timezone", "2")
             clang = myreg.GetValue("clang", "english")

@@ -328,10 +328,8 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
     ''' 226 10" gives "226-10". Fewer than three tokens shows the error and stops.
     ''' </summary>
     Sub getcninfo(ByVal cell As String)
-        Dim arr As String = cell
-
         Dim txttosearch As String
-        Dim stringsarray() As String = arr.Split(" "c)
+        Dim stringsarray() As String = cell.Split(" "c)
         Try
             txttosearch = stringsarray(1) & "-" & stringsarray(2)
         Catch ex As Exception
@@ -567,7 +565,6 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
     Private Function ResetPocketPC() As Integer
         Dim l As Integer
-        l = 0
         Dim lower As Integer = CTL_CODE(FILE_DEVICE_HAL, &HF, 0, 0)
         ' No input or output buffers are passed. l only receives the returned byte count.
         Return KernelIoControl(lower, IntPtr.Zero, 0, IntPtr.Zero, 0, l)
