@@ -463,7 +463,7 @@ Partial Public Class Form1
         Dim CCid As Int16
         Dim CClac As Int16
         If phonemodel = 6 Then
-            If comport.ToString = 9 Then CloseRasConnections()
+            If comport = 9 Then CloseRasConnections()
             bigstring = ""
             serialPort.PortName = "COM" + comport.ToString + ":"
             Try

@@ -295,8 +295,8 @@ Partial Public Class Form1
 
     Function ParseGPRMC(ByVal sentence As String) As Boolean
         Dim words() As String
-        Dim fractionaltime As String
-        Dim lonfractionaltime As String
+        Dim latminutes As String
+        Dim lonminutes As String
         Dim latdegconverted As String
         Dim londegconverted As String
         Dim londegrees As String
@@ -306,24 +306,24 @@ Partial Public Class Form1
         If ((words(3) <> "") And (words(4) <> "") And (words(5) <> "") And (words(6) <> "")) Then
             Try
                 latdegrees = words(3).Substring(0, 2)
-                fractionaltime = words(3).Substring(2, words(3).Length - 2)
+                latminutes = words(3).Substring(2, words(3).Length - 2)
                 If fpdegrees = True Then
-                    latdegconverted = latdegrees + "." + fractionaltime
+                    latdegconverted = latdegrees + "." + latminutes
                 Else
                     ' Converts NMEA ddmm.mmmm to decimal degrees, e.g. "4530.1234" gives 45 +
                     ' 30.1234/60 = 45.50205667, cut to 9 characters: "45.502056". With fpdegrees
                     ' the text is only joined, giving "45.30.1234".
-                    latdegconverted = (CInt(latdegrees) + CDbl(fractionaltime) * (1 / 60)).ToString
+                    latdegconverted = (CInt(latdegrees) + CDbl(latminutes) * (1 / 60)).ToString
                 End If
                 If (latdegconverted.Length > 9) Then
                     latdegconverted = latdegconverted.Substring(0, 9)
                 End If
                 londegrees = words(5).Substring(0, 3)
-                lonfractionaltime = words(5).Substring(3, words(5).Length - 3)
+                lonminutes = words(5).Substring(3, words(5).Length - 3)
                 If fpdegrees = True Then
-                    londegconverted = londegrees + "." + lonfractionaltime
+                    londegconverted = londegrees + "." + lonminutes
                 Else
-                    londegconverted = (CInt(londegrees) + CDbl(lonfractionaltime) * (1 / 60)).ToString
+                    londegconverted = (CInt(londegrees) + CDbl(lonminutes) * (1 / 60)).ToString
                 End If
                 If (londegconverted.Length > 9) Then
                     londegconverted = londegconverted.Substring(0, 9)
@@ -334,10 +334,10 @@ Partial Public Class Form1
                 ' Minutes can never exceed 59. Where "." is not the decimal sign, CDbl misreads
                 ' "30.1234" as a larger number, so the coordinates are replaced by this message.
                 ' Timer5 checks for this exact text.
-                If CDbl(lonfractionaltime) > 59 Then
+                If CDbl(lonminutes) > 59 Then
                     coords = "change digit sign to ""."" from regional settings"
                 End If
-                If CDbl(fractionaltime) > 59 Then
+                If CDbl(latminutes) > 59 Then
                     coords = "change digit sign to ""."" from regional settings"
                 End If
             Catch ex As Exception
@@ -398,7 +398,7 @@ Partial Public Class Form1
             ' Without a fix, the lost-GPS sound plays on every sixth tick, then the count
             ' restarts.
             If gpsinactive = 6 Then
-                If soundgpslost = True And gpscomport <> "0" Then
+                If soundgpslost = True And gpscomport <> 0 Then
                     InTheHand.Sound.Play(mtsfolder + "\sounds\gps_not_fixed.wv")
                 End If
                 gpsinactive = 0

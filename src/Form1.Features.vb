@@ -289,7 +289,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub MenuItem45_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem47.Click
+    Private Sub MenuItem47_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem47.Click
         Dim setST As SYSTEMTIME
 
         GetSystemTime(setST)

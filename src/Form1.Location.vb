@@ -382,11 +382,11 @@ Partial Public Class Form1
 
 
     Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
-        Dim iegprs As Byte() = New Byte(128) {}
+        Dim startupInfo As Byte() = New Byte(128) {}
         Dim pi As New ProcessInfo
         Dim command As String = "IExplore.exe"
         Dim parameters As String = "http://" + ip + "/p" + reteanew + TextBox1.Text
-        CreateProcess(command, parameters, IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, iegprs, pi)
+        CreateProcess(command, parameters, IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, pi)
     End Sub
 
     Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
@@ -462,7 +462,7 @@ Partial Public Class Form1
                     SerialPort.Close()
                 End If
             End If
-            If gpscomport <> "0" Then
+            If gpscomport <> 0 Then
                 SerialPort2.PortName = "COM" + gpscomport.ToString() + ":"
                 Try
                     SerialPort2.Open()

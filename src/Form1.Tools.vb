@@ -339,9 +339,9 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim textoresp As String
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim Fake As HttpWebRequest = WebRequest.Create("http://" & ip & "/v" & protocol & "cn2" & reteanew & "_" & txttosearch)
-            Fake.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
-            Dim webResponse As System.Net.HttpWebResponse = Fake.GetResponse()
+            Dim request As HttpWebRequest = WebRequest.Create("http://" & ip & "/v" & protocol & "cn2" & reteanew & "_" & txttosearch)
+            request.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
+            Dim webResponse As System.Net.HttpWebResponse = request.GetResponse()
             ' The reply is decoded as ASCII, so bytes above 127 do not come through as sent.
             Dim reader As StreamReader = New StreamReader(webResponse.GetResponseStream, System.Text.Encoding.ASCII)
             textoresp = reader.ReadToEnd
@@ -565,9 +565,9 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
     Private Function ResetPocketPC() As Integer
         Dim l As Integer
-        Dim lower As Integer = CTL_CODE(FILE_DEVICE_HAL, &HF, 0, 0)
+        Dim controlcode As Integer = CTL_CODE(FILE_DEVICE_HAL, &HF, METHOD_BUFFERED, FILE_ANY_ACCESS)
         ' No input or output buffers are passed. l only receives the returned byte count.
-        Return KernelIoControl(lower, IntPtr.Zero, 0, IntPtr.Zero, 0, l)
+        Return KernelIoControl(controlcode, IntPtr.Zero, 0, IntPtr.Zero, 0, l)
 
     End Function
 

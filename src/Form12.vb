@@ -40,7 +40,7 @@ Public Class Form12
 
         Dim m As Integer
         Dim pi As ProcessInfo
-        Dim cmdLineBytes() As Byte
+        Dim startupInfo() As Byte
 
         ' "^" separates the fields of the request built below, so it cannot appear inside the
         ' username; "_" is refused as well.
@@ -53,9 +53,9 @@ Public Class Form12
         Next
 
         ' New Byte(128) makes 129 bytes, passed as the startup info argument.
-        cmdLineBytes = New Byte(128) {}
+        startupInfo = New Byte(128) {}
         pi = New ProcessInfo()
-        CreateProcess("IExplore.exe", "http://" + mycaller12.myCaller.ip + "/v" + mycaller12.myCaller.protocol + "atr4" + TextBox1.Text + "^" + TextBox2.Text + "^" + TextBox3.Text, System.IntPtr.Zero, System.IntPtr.Zero, 0, 0, System.IntPtr.Zero, System.IntPtr.Zero, cmdLineBytes, pi)
+        CreateProcess("IExplore.exe", "http://" + mycaller12.myCaller.ip + "/v" + mycaller12.myCaller.protocol + "atr4" + TextBox1.Text + "^" + TextBox2.Text + "^" + TextBox3.Text, System.IntPtr.Zero, System.IntPtr.Zero, 0, 0, System.IntPtr.Zero, System.IntPtr.Zero, startupInfo, pi)
 
         Me.Hide()
     End Sub
@@ -79,12 +79,12 @@ Public Class Form12
             Exit Sub
         End If
         Dim pi As ProcessInfo
-        Dim cmdLineBytes() As Byte
+        Dim startupInfo() As Byte
 
-        cmdLineBytes = New Byte(128) {}
+        startupInfo = New Byte(128) {}
         pi = New ProcessInfo()
         ' The path carries atr5 followed by the e-mail alone.
-        CreateProcess("IExplore.exe", "http://" + mycaller12.myCaller.ip + "/v" + mycaller12.myCaller.protocol + "atr5" + TextBox2.Text, System.IntPtr.Zero, System.IntPtr.Zero, 0, 0, System.IntPtr.Zero, System.IntPtr.Zero, cmdLineBytes, pi)
+        CreateProcess("IExplore.exe", "http://" + mycaller12.myCaller.ip + "/v" + mycaller12.myCaller.protocol + "atr5" + TextBox2.Text, System.IntPtr.Zero, System.IntPtr.Zero, 0, 0, System.IntPtr.Zero, System.IntPtr.Zero, startupInfo, pi)
 
         Me.Hide()
     End Sub

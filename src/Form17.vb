@@ -43,9 +43,9 @@ Partial Public Class Form17
 
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim uploadimage1 As String
+            Dim uploadurl As String
             Dim uploadfile As String
-            uploadimage1 = "http://" & mycaller17.myCaller6.ip & ":90/up.php?filename=uploads\"
+            uploadurl = "http://" & mycaller17.myCaller6.ip & ":90/up.php?filename=uploads\"
             ' The server name is stamp_telefon_leaf. For example, "\My Documents\a.jpg" becomes
             ' DateTimeToFile(Now) & "_" & telefon & "_a.jpg", so repeated uploads of one file get
             ' distinct names.
@@ -53,7 +53,7 @@ Partial Public Class Form17
             Dim fileparts As String()
             fileparts = Me.TextBox1.Text.Split(New [Char]() {"\"c})
             uploadfile = uploadfile & fileparts(fileparts.Length - 1)
-            mycaller17.myCaller6.UploadFileBinary(Me.TextBox1.Text, uploadimage1 & mycaller17.myCaller6.URLEncode(uploadfile))
+            mycaller17.myCaller6.UploadFileBinary(Me.TextBox1.Text, uploadurl & mycaller17.myCaller6.URLEncode(uploadfile))
             Cursor.Current = Cursors.Default
             ' Adds the server file name between "|" delimiters, the same delimiter Label2 tells
             ' the user to keep message text before.

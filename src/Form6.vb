@@ -140,18 +140,18 @@ Public Class Form6
     End Sub
 
     Private Sub MenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem9.Click
-        Dim distantaperc As String = myCaller6.TextBox2.Text + ", "
-        Dim mobilname As String = myCaller6.TextBox3.Text
+        Dim countytown As String = myCaller6.TextBox2.Text + ", "
+        Dim description As String = myCaller6.TextBox3.Text
         If Not myCaller6.TextBox3.Text = "" Then
-            If myCaller6.TextBox3.Text.IndexOf(" / you have new messages") <> -1 Then mobilname = myCaller6.TextBox3.Text.Remove(myCaller6.TextBox3.Text.Length - " / you have new messages".Length, " / you have new messages".Length)
-            If mobilname.Substring(mobilname.Length - 1, 1) = "*" Then mobilname = mobilname.Remove(mobilname.Length - 1, 1)
-            If mobilname.IndexOf("(!)") <> -1 Then mobilname = mobilname.Remove(mobilname.Length - "(!)".Length, "(!)".Length)
+            If myCaller6.TextBox3.Text.IndexOf(" / you have new messages") <> -1 Then description = myCaller6.TextBox3.Text.Remove(myCaller6.TextBox3.Text.Length - " / you have new messages".Length, " / you have new messages".Length)
+            If description.Substring(description.Length - 1, 1) = "*" Then description = description.Remove(description.Length - 1, 1)
+            If description.IndexOf("(!)") <> -1 Then description = description.Remove(description.Length - "(!)".Length, "(!)".Length)
         End If
 
-        If distantaperc = " , " Then
+        If countytown = " , " Then
             Exit Sub
         End If
-        TextBox2.Text = TextBox2.Text + vbCrLf + vbCrLf + distantaperc + mobilname + " at " + Now.ToString
+        TextBox2.Text = TextBox2.Text + vbCrLf + vbCrLf + countytown + description + " at " + Now.ToString
 
     End Sub
 
