@@ -165,9 +165,9 @@ Partial Public Class Form1
         Dim responsedata As String
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim request As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create("http://" + ip + "/v" + protocol + "rms" + telefon + "_" + parola), System.Net.HttpWebRequest)
+            Dim request As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create("http://" + ip + "/v" + protocol + "rms" + telefon + "_" + parola)
             request.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
-            Dim response As System.Net.HttpWebResponse = CType(request.GetResponse(), System.Net.HttpWebResponse)
+            Dim response As System.Net.HttpWebResponse = request.GetResponse()
             Dim reader As New StreamReader(response.GetResponseStream, Encoding.ASCII)
             responsedata = reader.ReadToEnd()
             reader.Close()
@@ -246,9 +246,9 @@ Partial Public Class Form1
                     coordsmts = "0.0-0.0"
                     speedmts = "0"
                 End If
-                request = CType(System.Net.HttpWebRequest.Create("http://" + ip + "/v" + protocol + reteanew + TextBox1.Text + "_" + telefon + "_" + parola + "_" + coordsmts + "_" + speedmts + "_" + userinarea), System.Net.HttpWebRequest)
+                request = System.Net.HttpWebRequest.Create("http://" + ip + "/v" + protocol + reteanew + TextBox1.Text + "_" + telefon + "_" + parola + "_" + coordsmts + "_" + speedmts + "_" + userinarea)
                 request.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
-                Dim response As System.Net.HttpWebResponse = CType(request.GetResponse(), System.Net.HttpWebResponse)
+                Dim response As System.Net.HttpWebResponse = request.GetResponse()
                 Dim reader As New StreamReader(response.GetResponseStream, Encoding.ASCII)
                 Dim responsedata As String = reader.ReadToEnd()
                 reader.Close()

@@ -120,7 +120,7 @@ Public Class Form23
 
         apelstandard = uploadURL + "??????filename=" + mycaller23.mycaller17.myCaller6.URLEncode(words(words.Length - 1)) + "??????user=" + mycaller23.mycaller17.myCaller6.telefon + "??????comment=" + mycaller23.mycaller17.myCaller6.URLEncode(commentnew) + "??????password=" + mycaller23.mycaller17.myCaller6.parola
 
-        request = DirectCast(WebRequest.Create(apelstandard), HttpWebRequest)
+        request = WebRequest.Create(apelstandard)
         request.Method = "PUT"
         request.AllowWriteStreamBuffering = True
         requestStream = request.GetRequestStream()
@@ -136,7 +136,7 @@ Public Class Form23
             fileToUpload.Close()
             requestStream.Close()
         End Try
-        response = DirectCast(request.GetResponse(), HttpWebResponse)
+        response = request.GetResponse()
         responseFromserverStream = New StreamReader(response.GetResponseStream, Encoding.ASCII)
         responseFromServer = responseFromserverStream.ReadToEnd()
         responseFromserverStream.Close()

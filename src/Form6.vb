@@ -50,13 +50,13 @@ Public Class Form6
                 Cursor.Current = Cursors.WaitCursor
                 Dim request2 As System.Net.HttpWebRequest
 
-                request2 = CType(WebRequest.Create("http://" + myCaller6.ip + "/v" + myCaller6.protocol + "msg" + myCaller6.telefon + "^" + TextBox1.Text + "^" + myCaller6.URLEncode(TextBox2.Text) + "^" + myCaller6.parola), HttpWebRequest)
+                request2 = WebRequest.Create("http://" + myCaller6.ip + "/v" + myCaller6.protocol + "msg" + myCaller6.telefon + "^" + TextBox1.Text + "^" + myCaller6.URLEncode(TextBox2.Text) + "^" + myCaller6.parola)
 
                 Dim response2 As System.Net.HttpWebResponse
                 Dim reader2 As StreamReader
                 request2.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
 
-                response2 = CType(request2.GetResponse, HttpWebResponse)
+                response2 = request2.GetResponse
 
                 reader2 = New StreamReader(response2.GetResponseStream, System.Text.Encoding.ASCII)
                 Dim rs As String = reader2.ReadToEnd()
