@@ -1,4 +1,4 @@
-' The main window's features and tools (issue 6): the forms it opens, the server's replies, and what
+' The main window's features and tools: the forms it opens, the server's replies, and what
 ' the device stand-ins were asked (read from the file in OBMENO_LOG).
 Public Class FeatureTests
     Private ReadOnly cellfile As String = Path.GetTempFileName()
