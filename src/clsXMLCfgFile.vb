@@ -18,7 +18,6 @@ Public Class clsXMLCfgFile
     Public Shared Function GetConfigInfo(ByVal aSection As String, ByVal aKey As String, ByVal aDefaultValue As String, ByVal aFileName As String) As Collection
 
         Dim xmldoc As New XmlDocument
-        Dim test As String
         Dim errstr As Exception
         Dim result As New Collection
         Dim check As Boolean
@@ -159,7 +158,6 @@ Public Class clsXMLCfgFile
     End Function
 
     Private Shared Function GetChildNode(ByVal aNode As XmlNode, ByVal aName As String) As XmlNode
-        Dim n As XmlNode
         Dim nnode As XmlNode
 
         ' An empty segment, such as from "configuration//key", matches nothing and stops the walk
