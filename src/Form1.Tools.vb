@@ -631,11 +631,11 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
             myform19.myCaller19 = Me
             myform19.lang()
         End If
-        ' spcid must be set before GetSightPostData runs, since it is copied from TextBox1 only
+        ' spcid must be set before GetSignPostData runs, since it is copied from TextBox1 only
         ' here.
         spcid = TextBox1.Text
         myform19.Show()
-        myform19.GetSightPostData()
+        myform19.GetSignPostData()
     End Sub
 
 End Class

@@ -15,10 +15,10 @@ Public Class Form19
     End Sub
 
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
-        GetSightPostData()
+        GetSignPostData()
     End Sub
 
-    Public Sub GetSightPostData()
+    Public Sub GetSignPostData()
         ListView1.Clear()
         Dim tempresult As String
         Try
