@@ -46,9 +46,9 @@ Partial Public Class Form1
         strspt = stringtoprint.Split(",")
         For i = 0 To strspt.Length - 2
             Dim piece As String = strspt(i)
-            Dim achar As ListViewItem = New ListViewItem
-            achar.Text = piece
-            myform20.ListView1.Items.Add(achar)
+            Dim item As ListViewItem = New ListViewItem
+            item.Text = piece
+            myform20.ListView1.Items.Add(item)
         Next
     End Sub
 
@@ -197,9 +197,9 @@ Partial Public Class Form1
         For i = 1 To strs.Length - 1
             Dim piece As String = strs(i)
             Dim dataline() As String = piece.Split("|")
-            Dim achar As ListViewItem = New ListViewItem
-            achar.Text = dataline(0)
-            myform14.ListView1.Items.Add(achar)
+            Dim item As ListViewItem = New ListViewItem
+            item.Text = dataline(0)
+            myform14.ListView1.Items.Add(item)
         Next
 
     End Sub

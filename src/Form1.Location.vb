@@ -109,13 +109,13 @@ Partial Public Class Form1
                 Timer2.Enabled = False
                 Dim MyUri_tempor As String = "http://" + ip + "/v" + protocol + reteanew + TextBox1.Text + "_" + telefon + "_" + parola + "_" + coordsmts + "_" + speedmts + "_" + userinarea
 
-                Dim myrequest1 As HttpWebRequest = WebRequest.Create(MyUri_tempor)
-                myrequest1.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
-                Dim myresponse1 As HttpWebResponse = myrequest1.GetResponse
-                Dim mystreamreader8 As New StreamReader(myresponse1.GetResponseStream, System.Text.Encoding.ASCII())
-                Dim response_tempor As String = mystreamreader8.ReadToEnd()
-                mystreamreader8.Close()
-                myresponse1.Close()
+                Dim request As HttpWebRequest = WebRequest.Create(MyUri_tempor)
+                request.UserAgent = "Mozilla/4.0 (compatible; MSIE 5.01; Windows NT 5.0)"
+                Dim response As HttpWebResponse = request.GetResponse
+                Dim reader As New StreamReader(response.GetResponseStream, System.Text.Encoding.ASCII())
+                Dim response_tempor As String = reader.ReadToEnd()
+                reader.Close()
+                response.Close()
                 Cursor.Current = Cursors.Default
                 If MenuItem11.Text = "Manual Mode" Then
                     Timer1.Enabled = True
