@@ -13,7 +13,8 @@ dotnet build stubs/modem/Modem.vbproj -v:q -nologo >/dev/null
 [ -f "$state/cell.txt" ] || echo 200-6699 > "$state/cell.txt"
 export HOME="$state/home" MONO_IOMAP=all OBMENO_CELLFILE="$state/cell.txt" OBMENO_CONTACTS="$PWD/stubs/contacts.txt"
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
-mono stubs/server/bin/Debug/net48/LocationServer.exe ${OBMENO_PORT:=18090} stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
+: ${OBMENO_PORT:=18090}
+mono stubs/server/bin/Debug/net48/LocationServer.exe $OBMENO_PORT stubs/server/seed.txt "$state/uploads" > "$state/server.log" 2>&1 &
 export http_proxy=http://127.0.0.1:$OBMENO_PORT
 # The GPS receiver stand-in on a socat pty: the program opens $state/gps as COM7 (GPS COM port 7 in Hardware).
 rm -f "$state/gps" "$state/gps-line"
